@@ -68,7 +68,7 @@ namespace VideoChatReceiverLib
     /// <summary>
     ///_DVideoChatReceiverEvents_EventProvider
     ///</summary>
-    sealed internal class _DVideoChatReceiverEvents_EventProvider : _DVideoChatReceiverEvents_Event , IDisposable
+    sealed internal partial class _DVideoChatReceiverEvents_EventProvider : _DVideoChatReceiverEvents_Event , IDisposable
     {
         #region Class Fields
         /// <summary>
