@@ -1,0 +1,97 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Threading
+Imports WinsockCtrl
+Imports Xunit
+
+Public Class WinsockTests
+
+    ' イベントを Application.DoEvents で回しながら条件を待つ (5 秒まで)
+    Private Shared Function WaitFor(ByVal cond As Func(Of Boolean)) As Boolean
+        Dim limit As DateTime = DateTime.Now.AddSeconds(5)
+        While Not cond() AndAlso DateTime.Now < limit
+            Application.DoEvents()
+            Thread.Sleep(10)
+        End While
+        Return cond()
+    End Function
+
+    Private Shared Function FreePort() As Integer
+        Dim l As New TcpListener(IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
+        l.Stop()
+        Return port
+    End Function
+
+    ' 先生が待ち受け、生徒がつなぎ、電文が届き、先生が切ると生徒に Disconnected が来る
+    <Fact>
+    Public Sub TeacherAndStudentConnect()
+        Using frm As New Form   ' 部品はフォームのスレッドの文脈を取る
+            Dim uiThread As Integer = Thread.CurrentThread.ManagedThreadId
+            Dim threads As New List(Of Integer)
+            Dim teacher As Winsock = Nothing
+            Dim received As New List(Of Byte)
+            Dim listen As New Winsock
+            AddHandler listen.ConnectionRequest,
+                Sub(sender As Winsock, requestID As Socket)
+                    teacher = New Winsock   ' frmMainTea と同じく接続ごとに作る
+                    AddHandler teacher.DataArrival,
+                        Sub(s As Winsock, total As Integer)
+                            threads.Add(Thread.CurrentThread.ManagedThreadId)
+                            Dim buf As Byte() = New Byte(0) {}
+                            s.GetData(buf)
+                            received.AddRange(buf)
+                        End Sub
+                    teacher.Accept(requestID)
+                End Sub
+            listen.LocalPort = FreePort()
+            listen.Listen()
+
+            Dim student As New Winsock
+            Dim connected As Boolean = False
+            Dim disconnected As Boolean = False
+            AddHandler student.Connected, Sub(s As Winsock) connected = True
+            AddHandler student.Disconnected,
+                Sub(s As Winsock)
+                    s.Close()   ' frmMainStu と同じく閉じる
+                    disconnected = True
+                End Sub
+            student.Connect("127.0.0.1", listen.LocalPort)
+            Assert.True(WaitFor(Function() connected AndAlso teacher IsNot Nothing AndAlso teacher.IsConnected))
+
+            ' 枠付きの電文 (52 byte のヘッダ + 本文)。dravolia が組めたら TransData と BaseStream.Send に替える
+            Dim body As Byte() = Text.Encoding.UTF8.GetBytes(New String("碁"c, 5000))
+            Dim msg(52 + body.Length - 1) As Byte
+            msg(0) = &HFF
+            BitConverter.GetBytes(msg.Length).CopyTo(msg, 1)
+            body.CopyTo(msg, 52)
+            student.Send(msg)
+            Assert.True(WaitFor(Function() received.Count >= msg.Length))
+            Assert.Equal(msg, received.ToArray())
+            Assert.All(threads, Sub(id) Assert.Equal(uiThread, id))
+
+            teacher.Close()
+            Assert.True(WaitFor(Function() disconnected))
+            Assert.Equal(WinsockStates.sckClosed, student.GetState)
+            student.Close()
+            listen.Close()
+        End Using
+    End Sub
+
+    ' 誰も待ち受けていないポートにつなぐと HandleError が来て、状態は sckError か sckClosed
+    <Fact>
+    Public Sub ConnectToNobodyRaisesHandleError()
+        Using frm As New Form
+            Dim sock As New Winsock
+            Dim method As String = Nothing
+            AddHandler sock.HandleError, Sub(s As Winsock, d As String, m As String, ex As String) method = m
+            sock.Connect("127.0.0.1", FreePort())
+            Assert.True(WaitFor(Function() method IsNot Nothing))
+            Assert.True(sock.GetState = WinsockStates.sckError Or sock.GetState = WinsockStates.sckClosed)
+            Assert.False(sock.IsConnected)
+            sock.Close()
+        End Using
+    End Sub
+
+End Class
