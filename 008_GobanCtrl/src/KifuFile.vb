@@ -194,6 +194,7 @@ Public Class KifuFile
         End If
         ' new root element
         Dim sCurrent As String = str.Substring(0, nChildCount)
+        sCurrent = Regex.Replace(sCurrent, "\](a[bw])\[", "];$1[", RegexOptions.IgnoreCase)  ' ab[aa]aw[cc] -> ab[aa];aw[cc]
         ' something like  B[aa];W[bb];w[cc]
         ' divided into B[aa]  W[bb] W[cc]
         Dim arrCord As String() = sCurrent.Split(";"c)
@@ -279,7 +280,7 @@ Public Class KifuFile
                         strTemp.AppendFormat("{0}", IIf(st.Color = StoneColor.BLACK, "BL", "WL"))
                         strTemp.AppendFormat("[{0}]", st.TimeLeft)
                     End If
-                Case StoneMoveType.ADDSTONE
+                Case StoneMoveType.PLACE
                     If (nAddColor <> st.Color) Then
                         strTemp.AppendFormat(";")
                         strTemp.AppendFormat("{0}", IIf(st.Color = StoneColor.BLACK, "AB", "AW"))

@@ -150,7 +150,7 @@ Public Class Stone
         Return Clone()
     End Function
     ''' <summary>
-    ''' A black move at (3,4) gives "MB(3,4)". Move types other than MOVE, PASS and ADDSTONE print
+    ''' A black move at (3,4) gives "MB(3,4)". Move types other than MOVE, PASS and PLACE print
     ''' "?".
     ''' </summary>
     Public Overrides Function ToString() As String
@@ -160,7 +160,7 @@ Public Class Stone
                 ret += "M"
             Case StoneMoveType.PASS
                 ret += "P"
-            Case StoneMoveType.ADDSTONE
+            Case StoneMoveType.PLACE
                 ret += "A"
             Case Else
                 ret += "?"
