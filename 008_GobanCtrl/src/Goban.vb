@@ -276,8 +276,8 @@ Public Class Goban
   Private Function ReadKifu(ByVal strFile As String, ByVal bByButton As Boolean) As Boolean
     Dim kf As New KifuFile
     If Not kf.LoadFile(strFile, False, bByButton) Then Return False
-    ' 読み込んだだけでは手順が組み立っていないので、初手に戻してから最後へ進める
-    kf.KifuObj.DoNavi(NaviType.MOVE_START)
+    ' 読み込んだだけでは手順が組み立っていないので、その場で組み立て直して(どの手にも当たらない UID)から最後へ進める
+    kf.KifuObj.DoNaviTo(String.Empty)
     kf.KifuObj.DoNavi(NaviType.MOVE_END)
     SetKifu(kf.KifuObj)
     m_strSourceFile = strFile
