@@ -15,7 +15,8 @@ Public Class frmMain
     Private Declare Function SendMessage Lib "User32.Dll" ( _
     ByVal hWnd As IntPtr, ByVal Msg As Integer, _
     ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    Private Declare Unicode Function FindWindow Lib "user32.dll" Alias "FindWindow" (ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
+    ' The strings go as plain LPWStr: a Declare passes a ByVal String by reference, which Mono cannot do for Nothing or copy back.
+    Private Declare Unicode Function FindWindow Lib "user32.dll" Alias "FindWindow" (<MarshalAs(UnmanagedType.LPWStr)> ByVal lpClassName As String, <MarshalAs(UnmanagedType.LPWStr)> ByVal lpWindowName As String) As IntPtr
     Public Declare Auto Function MoveWindow Lib "user32.dll" Alias "MoveWindow" (ByVal hWnd As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal bRepaint As Boolean) As Boolean
     Public Declare Auto Function GetWindowPlacement Lib "user32" (ByVal hwnd As IntPtr, ByRef lpwndpl As WINDOWPLACEMENT) As Int32
     Public Declare Auto Function SetParent Lib "user32.dll" Alias "SetParent" (ByVal hWndChild As IntPtr, ByVal hWndNewParent As IntPtr) As Integer
