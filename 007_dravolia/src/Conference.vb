@@ -34,7 +34,7 @@ Public Class Conference
         End If
 
         Util.CleanProcess(Constant.PRC_VELRALOR)
-        Dim strApp As String = Util.AppPath() & "\" & Constant.PRC_VELRALOR & ".exe"
+        Dim strApp As String = IO.Path.Combine(Util.AppPath(), Constant.PRC_VELRALOR & ".exe")
         ' Argument order is key, video port, quoted caption, panel handle. Inner quotes become \"
         ' so the caption stays one argument, and a null caption is sent as "".
         Dim strArg As String = Constant.LICENSEKEY & Space(1) &

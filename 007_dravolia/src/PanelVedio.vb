@@ -64,9 +64,9 @@ Public Class PanelVedio
         End If
 
         If bStudent Then
-            strProcess = Util.AppPath & "\" & common.Constant.PRC_IGCSSENDER & ".exe"
+            strProcess = IO.Path.Combine(Util.AppPath, common.Constant.PRC_IGCSSENDER & ".exe")
         Else
-            strProcess = Util.AppPath & "\" & common.Constant.PRC_IGCSENDER & ".exe"
+            strProcess = IO.Path.Combine(Util.AppPath, common.Constant.PRC_IGCSENDER & ".exe")
         End If
         ' Quotes are stripped from the text values so they cannot end their quoted argument early.
         ' The window handle goes last and unquoted.
@@ -90,9 +90,9 @@ Public Class PanelVedio
         Dim strBmpPath As String = Application.StartupPath & "\webcam.bmp"
 
         If bStudent Then
-            strProcess = Util.AppPath & "\" & common.Constant.PRC_IGCSRECEIVER & ".exe"
+            strProcess = IO.Path.Combine(Util.AppPath, common.Constant.PRC_IGCSRECEIVER & ".exe")
         Else
-            strProcess = Util.AppPath & "\" & common.Constant.PRC_LORBEVIA & ".exe"
+            strProcess = IO.Path.Combine(Util.AppPath, common.Constant.PRC_LORBEVIA & ".exe")
         End If
         strCommand = """" & Replace(strIP, """", "") & """" & Space(1) & """" & nPort & """" & Space(1) & """" & Replace(strKey, """", "") & """" & Space(1) & _
                      """" & nConfNumber & """" & Space(1) & """" & nUserId & """" & Space(1) & """" & bVideo & """" & Space(1) & _

@@ -5,7 +5,7 @@ Imports dravolia.common
 
 Public Class Program
     <STAThread()>
-    Public Shared Sub Main()
+    Public Shared Sub Main(ByVal args() As String)
         ' Both handlers are registered first so that failures in any later startup step are logged
         ' too.
         AddHandler Application.ThreadException, AddressOf Application_ThreadException 'Thread例外ログ
@@ -18,6 +18,10 @@ Public Class Program
 
         'ログ記録
         Log.TraceLog("★★★ Process Started")
+
+        '起動引数で利用者を指定(TEACHER / STUDENT / HIBRID)。無ければ Constant の値のまま
+        Dim user As Constant.USER
+        If args.Length > 0 AndAlso [Enum].TryParse(args(0), True, user) Then Constant.USERTYPE = user
 
         Select Case (Constant.USERTYPE)
             ' HIBRID clears the teacher's helper processes, but at startup it falls to Case Else
@@ -55,8 +59,8 @@ Public Class Program
     End Sub
 
     ''' <summary>
-    ''' Returns Nothing when no other process with this process's name is found; Main exits on any
-    ''' non-Nothing result.
+    ''' Returns another running process with this process's name whose executable is this same
+    ''' assembly, or Nothing; Main exits on any non-Nothing result.
     ''' </summary>
     Public Shared Function checkInstance() As Process
         Dim instance As System.Diagnostics.Process
@@ -69,7 +73,7 @@ Public Class Program
             If instance.Id <> prc.Id Then
                 'アセンブリのあるパスが一致するか調べる
                 If Assembly.GetExecutingAssembly().Location = _
-                        prc.MainModule.FileName Then
+                        instance.MainModule.FileName Then
                     '一致するプロセスが見つかった時
                     Return instance
                 End If

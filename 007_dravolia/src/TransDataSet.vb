@@ -317,7 +317,7 @@ Public Class TransDataGtp
                 Dim lstPoint As New List(Of Point)
                 Dim eResult As GobanCtrl.Over = GetGameOver(strResult, lstPoint)
                 Select Case eResult
-                    Case GobanCtrl.Over.Request
+                    Case GobanCtrl.Over.RQ
                         strRet &= "RQ"
                     Case GobanCtrl.Over.OK
                         strRet &= "OK"

@@ -115,7 +115,7 @@ Partial Class dlgGobanSet
         Me.Goban1.InGame = False
         Me.Goban1.InLecture = False
         Me.Goban1.KifuPath = Nothing
-        Me.Goban1.Mode = GobanCtrl.Mode.Setting
+        Me.Goban1.Mode = GobanCtrl.Mode.Normal
         Me.Goban1.MyName = Nothing
         Me.Goban1.Name = "Goban1"
         Me.Goban1.OpName = Nothing

@@ -410,7 +410,7 @@ Public Class dlgGobanSet
             Design.SetStoneImageWTry(CType(Nothing, System.Drawing.Bitmap))
         End If
 
-        Design.SetUserColorTry(GobanColor.Background, lblBackColor.BackColor)
+        Design.SetUserColorTry(GobanColor.Goban, lblBackColor.BackColor)
         Design.SetUserColorTry(GobanColor.Active, lblActive.ForeColor)
         Design.SetUserColorTry(GobanColor.Inactive, lblInactive.ForeColor)
         Design.SetUserColorTry(GobanColor.LabelCurMove, lblLabelCurMove.ForeColor)

@@ -48,7 +48,7 @@ Partial Class dlgKifuRef
         Me.Goban1.InGame = False
         Me.Goban1.InLecture = False
         Me.Goban1.KifuPath = Nothing
-        Me.Goban1.Mode = GobanCtrl.Mode.Review
+        Me.Goban1.Mode = GobanCtrl.Mode.Normal
         Me.Goban1.MyName = Nothing
         Me.Goban1.Name = "Goban1"
         Me.Goban1.OpName = Nothing

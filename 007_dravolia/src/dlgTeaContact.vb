@@ -20,7 +20,7 @@ Public Class dlgTeaContact
             ' Item 0 is the "all" entry, so combo item n matches student n - 1 in the Tag list.
             lstTo.Add(Me.cmbTo.Tag(Me.cmbTo.SelectedIndex - 1).strEmail)
         End If
-        Dim result As Boolean = Util.SendMail(m_Data.Mail.strServer _
+        Dim result As Boolean = Util.SendMail(m_Data.Mail.strServer, m_Data.Mail.strPort _
                                             , m_Data.Mail.strUser _
                                             , m_Data.Mail.strPassword _
                                             , m_Data.Mail.strEmail _

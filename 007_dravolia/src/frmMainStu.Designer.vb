@@ -220,7 +220,7 @@ Partial Class frmMainStu
         Me.gbnLecture.InGame = False
         Me.gbnLecture.InLecture = False
         Me.gbnLecture.KifuPath = Nothing
-        Me.gbnLecture.Mode = GobanCtrl.Mode.LectureClient
+        Me.gbnLecture.Mode = GobanCtrl.Mode.Lecture
         Me.gbnLecture.MyName = Nothing
         Me.gbnLecture.Name = "gbnLecture"
         Me.gbnLecture.OpName = Nothing

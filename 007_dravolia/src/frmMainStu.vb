@@ -282,7 +282,7 @@ Public Class frmMainStu
                 OnReceiveGtp(dt)
             Case DataType.CNF
                 OnReceiveCnf(dt)
-            Case DataType.SET
+            Case DataType.STT
                 OnReceiveSet(dt)
         End Select
         Log.TraceLog("↑ OnReceiveData")
@@ -449,10 +449,10 @@ Public Class frmMainStu
         Dim lstDead As New List(Of Point)
         Dim Result As String = String.Empty
         Select Case dt.GetGameOver(Result, lstDead)
-            Case GobanCtrl.Over.Result
+            Case GobanCtrl.Over.RS
                 gbnGame.GTP_GameOver(Result)
                 AdjustKifuTab(m_ClassS.strID)
-            Case GobanCtrl.Over.Calc
+            Case GobanCtrl.Over.RQ
                 tabMain.SelectedIndex = 0
                 If gbnGame.GTP_Calc(Result, lstDead) Then
                     Dim gtp As New TransDataGtp(m_Student.BaseStream, True)
@@ -460,7 +460,7 @@ Public Class frmMainStu
                     gtp.SetFieldSender(m_Student.Id)
                     gtp.SetFieldTmstmp()
                     gtp.SetFieldType(DataType.GTP)
-                    gtp.SetGameOver(GobanCtrl.Over.CalcSync, Result, Nothing)
+                    gtp.SetGameOver(GobanCtrl.Over.OK, Result, Nothing)
 
                     DataSend(gtp)
 
@@ -472,7 +472,7 @@ Public Class frmMainStu
                     gtp.SetFieldSender(m_Student.Id)
                     gtp.SetFieldTmstmp()
                     gtp.SetFieldType(DataType.GTP)
-                    gtp.SetGameOver(GobanCtrl.Over.CalcReject, Result, Nothing)
+                    gtp.SetGameOver(GobanCtrl.Over.NG, Result, Nothing)
 
                     DataSend(gtp)
                 End If

@@ -173,7 +173,7 @@ Public Class frmMainTea
 
                     If dlgConf.ShowDialog() = DialogResult.OK Then
                         Goban.CloseGame()
-                        Me.GtpGameOver(e.RowIndex, GobanCtrl.Over.TERMINATE, Constant.NA)
+                        Me.GtpGameOver(e.RowIndex, GobanCtrl.Over.RS, Constant.NA)
                         Goban.Refresh()
 
                         Dim moveGoban As GobanCtrl.Goban = GetPlayGoban(Goban)
@@ -753,7 +753,7 @@ Public Class frmMainTea
         obj.Goban = gban
         obj.Lecture = True
         gban.IconMode = True
-        gban.Mode = GobanCtrl.Mode.VIEW
+        gban.Mode = GobanCtrl.Mode.Game
         gban.Student = obj
         gban.Teacher = m_Teacher
         gban.Dock = DockStyle.Fill
@@ -914,23 +914,23 @@ Public Class frmMainTea
     Private Sub OnReceiveGtp(ByVal dt As TransDataGtp)
         Log.TraceLog("→ " & System.Reflection.MethodBase.GetCurrentMethod.Name)
         Select Case dt.GetCmd()
-            Case GobanCtrl.Cmd.GMO
+            Case GobanCtrl.Cmd.GameOver
                 OnReceiveGtpGameOver(dt)            'ゲーム決着
-            Case GobanCtrl.Cmd.GMV
+            Case GobanCtrl.Cmd.Move
                 OnReceiveGtpMove(dt)                '石移動
-            Case GobanCtrl.Cmd.GMR
+            Case GobanCtrl.Cmd.MoveBackReq
                 OnReceiveGtpMoveBackReq(dt)         '取消依頼
-            Case GobanCtrl.Cmd.GMB
+            Case GobanCtrl.Cmd.MoveBack
                 OnReceiveGtpMoveBack(dt)            '取消
-            Case GobanCtrl.Cmd.LTR
+            Case GobanCtrl.Cmd.LectureReq
                 OnReceiveGtpLectureReq(dt)          '講義依頼
-            Case GobanCtrl.Cmd.LTQ
+            Case GobanCtrl.Cmd.LectureQA
                 OnReceiveGtpLectureQA(dt)           'QA
-            Case GobanCtrl.Cmd.LTS
+            Case GobanCtrl.Cmd.LectureQASync
                 OnReceiveGtpLectureQASync(dt)       'QA同期
-            Case GobanCtrl.Cmd.LTE
+            Case GobanCtrl.Cmd.LectureQAEnd
                 OnReceiveGtpLectureQAEnd(dt)        'QA終了
-            Case GobanCtrl.Cmd.LQA
+            Case GobanCtrl.Cmd.LectureQAReq
                 OnReceiveGtpLectureQAReq(dt)        'QA依頼
 
         End Select
@@ -955,14 +955,14 @@ Public Class frmMainTea
         Dim gban2 As GobanCtrl.Goban = GetPlayGoban(Goban)
 
         Select Case Ret
-            Case Over.MATED, Over.OTHER
+            Case Over.RS, Over.OK
                 Goban.GTP_GameOver(strResult)
                 Goban.Refresh()
                 If gban2 IsNot Nothing Then
                     gban2.GTP_GameOver(strResult)
                     gban2.Refresh()
                 End If
-            Case Over.CANCELED
+            Case Over.NG
                 Dim Dlg As New dlgOK
                 Dlg.Msg = Resource.frmMainTea_dlgOK_ResultRefused
                 Dlg.ShowDialog()

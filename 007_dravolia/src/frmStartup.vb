@@ -394,12 +394,12 @@ Public Class frmStartup
             dlg.ShowDialog()
             Return
         End If
-        ' The test mail goes to the sender's own address. Server, user and password come from the
-        ' boxes as typed, before saving, but the display name comes from the saved teacher data.
+        ' The test mail goes to the sender's own address. Server, port, user and password come from
+        ' the boxes as typed, before saving, but the display name comes from the saved teacher data.
         lstAddress.Add(txtEmail.Text)
 
         '送信
-        Dim ret As Boolean = Util.SendMail(txtServer.Text, txtUser.Text, txtPassword.Text, txtEmail.Text _
+        Dim ret As Boolean = Util.SendMail(txtServer.Text, txtPort.Text, txtUser.Text, txtPassword.Text, txtEmail.Text _
                 , m_Data.Teacher.strFullName, lstAddress _
                 , My.Resources.Resource.frmStartup_MailSubject _
                 , My.Resources.Resource.frmStartup_MailContents, Nothing)
