@@ -10,10 +10,7 @@ Public Class GobanControlTests
         Inherits Goban
 
         Public Sub ClickAt(ByVal x As Integer, ByVal y As Integer, Optional ByVal btn As MouseButtons = MouseButtons.Left)
-            Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-            Dim rc As Object = GetType(Goban).GetMethod("BoardRect", flags).Invoke(Me, New Object() {ClientRectangle})
-            Dim px As Point = CType(GetType(Goban).GetMethod("PointToPixel", flags).Invoke(Me, New Object() {rc, New Point(x, y)}), Point)
-            OnMouseDown(New MouseEventArgs(btn, 1, px.X, px.Y, 0))
+            FormDriver.ClickBoard(Me, x, y, btn)
         End Sub
     End Class
 

@@ -7,6 +7,7 @@ Imports System.Resources
 Imports dravolia
 Imports dravolia.common
 Imports Xunit
+Imports Tests.FormDriver
 
 ''' <summary>
 ''' 開始画面(講師 frmStartup、生徒 dlgStartup)の仕事を、利用者と同じ操作で確かめる。欄に書いてボタンを押し、
@@ -19,9 +20,7 @@ Public Class StartScreenTests
 
     Private Shared ReadOnly s_Xml As String = Path.Combine(Util.AppPath(), "STANDALONE.XML")
     Private Shared ReadOnly s_Kifu As String = Path.Combine(Util.AppPath(), Constant.KIFU_FOLDER)
-    Private Shared ReadOnly s_Settings As ApplicationSettingsBase = CType(GetType(frmStartup).Assembly.GetType("dravolia.My.MySettings") _
-        .GetProperty("Default", BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), ApplicationSettingsBase)
-    Private Shared ReadOnly s_Res As New ResourceManager("dravolia.Resource", GetType(frmStartup).Assembly)
+    Private Shared ReadOnly s_Settings As ApplicationSettingsBase = FormDriver.Settings
 
     Private ReadOnly m_Forms As New List(Of Form)
     Private ReadOnly m_HadKifu As Boolean = Directory.Exists(s_Kifu)
@@ -72,14 +71,6 @@ Public Class StartScreenTests
         Return frm
     End Function
 
-    Private Shared Function Ctl(Of T As Control)(ByVal owner As Control, ByVal name As String) As T
-        Return CType(owner.Controls.Find(name, True).Single(), T)
-    End Function
-
-    Private Shared Function Res(ByVal key As String) As String
-        Return s_Res.GetString(key)
-    End Function
-
     Private Shared Function Saved() As StandAloneData
         Return StandAloneData.LoadData()
     End Function
@@ -87,12 +78,6 @@ Public Class StartScreenTests
     Private Shared Function Student(ByVal name As String, ByVal mail As String) As StandAloneData.User
         Return New StandAloneData.User With {.strFullName = name, .strEmail = mail}
     End Function
-
-    ' 表のセルを押す(DataGridView が利用者のクリックで呼ぶのと同じ OnCellClick)
-    Private Shared Sub ClickCell(ByVal grd As DataGridView, ByVal col As Integer, ByVal row As Integer)
-        GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic) _
-            .Invoke(grd, New Object() {New DataGridViewCellEventArgs(col, row)})
-    End Sub
 
     Private Shared Sub ClickLink(ByVal lnk As LinkLabel)
         GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic) _
@@ -102,35 +87,6 @@ Public Class StartScreenTests
     Private Shared Sub SelectRow(ByVal grd As DataGridView, ByVal row As Integer)
         grd.ClearSelection()
         grd.Rows(row).Selected = True
-    End Sub
-
-    ''' <summary>次に開くモーダル画面 T に答える: act が利用者のように入力してボタンを押す。</summary>
-    Private Shared Function Answer(Of T As Form)(ByVal act As Action(Of T), Optional ByVal which As Func(Of T, Boolean) = Nothing) As Timer
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                Dim dlg As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(
-                                    Function(f) f.Visible AndAlso f.Modal AndAlso (which Is Nothing OrElse which(f)))
-                                If dlg Is Nothing Then Return
-                                tm.Dispose()
-                                act(dlg)
-                            End Sub
-        tm.Start()
-        Return tm
-    End Function
-
-    ' 次の dlgOK / dlgConfirm で「ＯＫ」「はい」を押し、出ていた文言を msgs に足す
-    Private Shared Sub AnswerOK(ByVal msgs As List(Of String))
-        Answer(Of dlgOK)(Sub(d)
-                             msgs.Add(d.Msg)
-                             Ctl(Of Button)(d, "btnOK").PerformClick()
-                         End Sub)
-    End Sub
-
-    Private Shared Sub AnswerConfirm(ByVal msgs As List(Of String))
-        Answer(Of dlgConfirm)(Sub(d)
-                                  msgs.Add(d.Msg)
-                                  Ctl(Of Button)(d, "btnOK").PerformClick()
-                              End Sub)
     End Sub
 
     ' 次のファイル選択画面でファイルを選ぶ(Mono の画面: ファイル名欄は一番上の素の ComboBox)

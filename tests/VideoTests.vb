@@ -6,27 +6,10 @@ Imports System.Reflection
 Imports System.Threading
 Imports Microsoft.VisualBasic.ApplicationServices
 Imports Xunit
+Imports Tests.FormDriver
 
 ' ビデオの補助プログラム (VelraLor, LorbeVia, DRAVOLIASender) を、dravolia が渡す引数でフォームごと動かす
 Public Class VideoTests
-
-    ' イベントを Application.DoEvents で回しながら条件を待つ (5 秒まで)
-    Private Shared Function WaitFor(ByVal cond As Func(Of Boolean)) As Boolean
-        Dim limit As DateTime = DateTime.Now.AddSeconds(5)
-        While Not cond() AndAlso DateTime.Now < limit
-            Application.DoEvents()
-            Thread.Sleep(10)
-        End While
-        Return cond()
-    End Function
-
-    Private Shared Function FreePort() As Integer
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-        Return port
-    End Function
 
     ' プログラムの My.Application に、起動時と同じコマンドライン引数を持たせる
     Private Shared Sub SetArgs(ByVal frmType As Type, ByVal ParamArray args() As String)

@@ -3,26 +3,9 @@ Imports System.Net.Sockets
 Imports System.Threading
 Imports WinsockCtrl
 Imports Xunit
+Imports Tests.FormDriver
 
 Public Class WinsockTests
-
-    ' イベントを Application.DoEvents で回しながら条件を待つ (5 秒まで)
-    Private Shared Function WaitFor(ByVal cond As Func(Of Boolean)) As Boolean
-        Dim limit As DateTime = DateTime.Now.AddSeconds(5)
-        While Not cond() AndAlso DateTime.Now < limit
-            Application.DoEvents()
-            Thread.Sleep(10)
-        End While
-        Return cond()
-    End Function
-
-    Private Shared Function FreePort() As Integer
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-        Return port
-    End Function
 
     ' 先生が待ち受け、生徒がつなぎ、電文が届き、先生が切ると生徒に Disconnected が来る
     <Fact>

@@ -48,6 +48,8 @@ public class AxVideoChatReceiver : Control, ISupportInitialize {
 
     /// <summary>Shows the picture in place of video (read through a stream, so "\" paths work under MONO_IOMAP).</summary>
     public virtual void ReceiverVideoNoVideoImage(string strBmpFile) {
+        // A picture that is not there leaves the window without one.
+        if (!File.Exists(strBmpFile)) return;
         BackgroundImage = Image.FromStream(new MemoryStream(File.ReadAllBytes(strBmpFile)));
         BackgroundImageLayout = ImageLayout.Stretch;
     }
