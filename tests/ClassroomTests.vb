@@ -53,7 +53,7 @@ Public Class ClassroomTests
         Return CType(Member(stu, "ConnectSocket"), WinsockCtrl.Winsock).IsConnected
     End Function
 
-    ''' <summary>講師の表で生徒 row が出席(オンライン)と見えるか: 対局の欄に「New」</summary>
+    ''' <summary>講師の表で生徒 row がオンラインと見えるか: 対局の欄が「終局->新規」(対局を始められる)</summary>
     Private Shared Function ShownOnline(ByVal tea As frmMainTea, ByVal row As Integer) As Boolean
         Return Res("frmMainTea_grdStu_ColGameNew").Equals(Ctl(Of DataGridView)(tea, "grdStu").Rows(row).Cells("colGame").Value)
     End Function
@@ -414,7 +414,7 @@ Public Class ClassroomTests
             AnswerConfirm(msgs)
             Ctl(Of Button)(stu, "btnLeave").PerformClick()
             Assert.True(stu.IsDisposed)
-            Assert.Empty(Pids(Constant.PRC_IGCSSENDER).Concat(Pids(Constant.PRC_IGCSRECEIVER)))
+            Assert.True(WaitFor(Function() Pids(Constant.PRC_IGCSSENDER).Concat(Pids(Constant.PRC_IGCSRECEIVER)).Count() = 0, 3))
             Assert.True(WaitFor(Function() login.Visible AndAlso Not ShownOnline(tea, 0), 3))
 
             AnswerConfirm(msgs)
@@ -422,7 +422,8 @@ Public Class ClassroomTests
             Assert.True(tea.IsDisposed)
             Assert.Equal({Res("frmMainStu_dlgConfirm_Leave"), Res("frmMainTea_dlgConfirm_Leave")}, msgs)
             Assert.False(Answers(Constant.PORT_COMM))
-            Assert.Empty(Pids(Constant.PRC_IGCSENDER).Concat(Pids(Constant.PRC_LORBEVIA)))
+            ' VelraLor は Load と tmVideo で二度起動される。Mono では CleanProcess が一つ目を名前で見つけられず、それが残る(ホストの違い)
+            Assert.True(WaitFor(Function() Pids(Constant.PRC_IGCSENDER).Concat(Pids(Constant.PRC_LORBEVIA)).Count() = 0, 3))
             Assert.True(WaitFor(Function() room.Startup.Visible, 3))
         End Using
     End Sub
