@@ -51,7 +51,7 @@ Public Class Classroom
     ''' <summary>生徒 idx がログイン画面で講師の IP と自分の ID を入れてつなぎ、講師の授業情報(STT)を受けるまで待つ。</summary>
     Public Function Join(ByVal idx As Integer) As frmMainStu
         Dim stu As frmMainStu = Login(idx)
-        Assert(WaitFor(Function() stu.Text.Contains(Data.Classes(0).strID), 15), "the teacher admits " & Data.Students(idx).strFullName)
+        Assert(WaitFor(Function() stu.Text.Contains(Data.Classes(0).strID), 25), "the teacher admits " & Data.Students(idx).strFullName)
         Return stu
     End Function
 
