@@ -78,8 +78,7 @@ Public Class dlgLecture
         _SeqNo = 0
         _Label = Asc("A")
         Me.Goban1.ClearLabel()
-        ' A new timestamp identifies this lecture session. The end notice sent on closing carries
-        ' it.
+        ' A new timestamp identifies this lecture session; each position sent carries it.
         _SymbleCode = TimeUtil.getTimeStampLog()
 
         ' 1局面目を送信
@@ -154,7 +153,7 @@ Public Class dlgLecture
             dt.SetFieldSender(Me._Teacher.Id)
             dt.SetFieldTmstmp()
             dt.SetFieldType(DataType.GTP)
-            dt.SetLectureEnd(_SymbleCode)
+            dt.SetLectureEnd()
             Me.DataSend(dt)
         End If
 
