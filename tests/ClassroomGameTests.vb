@@ -41,6 +41,18 @@ Public Class ClassroomGameTests
         Return String.Concat(pos.Select(Function(p, i) p.X.ToString("D2") & p.Y.ToString("D2") & Chr(codes(i))))
     End Function
 
+    ' 生徒の棋譜を一つ KIFU\クラス\生徒 に書く (黒 一郎、白 先生、黒の一手)
+    Private Shared Sub WriteRecord(ByVal room As Classroom, ByVal classId As String, ByVal name As String, ByVal result As String, ByVal x As Integer)
+        Dim kf As New KifuFile
+        kf.KifuObj = New Kifu(19)
+        kf.KifuObj.PB = "一郎"
+        kf.KifuObj.PW = "先生"
+        kf.KifuObj.DT = "2024-04-01 18:00"
+        kf.KifuObj.RE = result
+        kf.KifuObj.DoMove(New Stone(x, x, StoneMoveType.MOVE, StoneColor.BLACK, StoneState.ONBOARD))
+        kf.SaveFile(Path.Combine(Util.GetKifuDir(classId, room.Data.Students(0).strID), name))
+    End Sub
+
     Private Shared Function Board(ByVal owner As Control, ByVal name As String) As Goban
         Return Ctl(Of Goban)(owner, name)
     End Function
@@ -54,6 +66,28 @@ Public Class ClassroomGameTests
         Assert.True(WaitFor(Function() Board(stu, "gbnGame").InGame, 10), "step 2")
         Return Application.OpenForms.OfType(Of dlgPlayGame)().Single()
     End Function
+
+    <Fact>
+    Public Sub StartAGame()
+        Using room As New Classroom("一郎")
+            Dim stu As frmMainStu = Join(room, 0)
+            Dim titles As New List(Of String)
+            Answer(Of dlgKyokuset)(Sub(d) titles.Add(d.Text), Function(d) titles.Count = 0)
+            Dim play As dlgPlayGame = StartGame(room, stu)
+            Dim gbIcon As Goban = Ctl(Of Control)(room.Teacher, "pnlGoban").Controls.OfType(Of Goban)().Single()
+            Dim gbStu As Goban = Board(stu, "gbnGame")
+            Assert.NotEmpty(titles(0))
+
+            ' 生徒は同じ名前の棋譜を自分の KIFU\クラス\生徒 に保存し、黒番 (自分の番) の対局を出す
+            Dim saved As String = Path.Combine(Util.GetKifuDir(room.Data.Classes(0).strID, room.Data.Students(0).strID), Path.GetFileName(gbIcon.KifuPath))
+            Assert.True(File.Exists(saved))
+            Assert.Equal("一郎", gbStu.KifuObj.PB)
+            Assert.Equal("先生", gbStu.KifuObj.PW)
+            Assert.True(gbStu.CanMove)
+            Assert.True(gbIcon.InGame AndAlso Board(play, "Goban1").InGame)
+            Assert.False(gbIcon.CanMove)
+        End Using
+    End Sub
 
     <Fact>
     Public Sub PlayAGame()
@@ -105,6 +139,8 @@ Public Class ClassroomGameTests
             Dim kf As New KifuFile
             Assert.True(kf.LoadFile(gbIcon.KifuPath, True, False))
             Assert.Equal("W+R", kf.KifuObj.RE)
+            Dim grdKifu As DataGridView = Ctl(Of DataGridView)(stu, "grdKifu")
+            Assert.Equal("W+R", grdKifu.Rows.Cast(Of DataGridViewRow)().Single().Cells("colRes").Value)
         End Using
     End Sub
 
@@ -192,6 +228,17 @@ Public Class ClassroomGameTests
             Assert.True(gbPlay.CanMove)
             ClickBoard(gbPlay, 16, 16)
             Assert.True(WaitFor(Function() gbStu.CanMove), "W 16,16")
+
+            ' 続けた対局を先生が投了すると、結果 B+R が同じ棋譜に書かれる
+            AnswerBoard("dlgConfirm", True)
+            AnswerBoard("dlgOK", True)
+            AnswerBoard("dlgOK", True)
+            Press(gbPlay, "投了")
+            Assert.True(WaitFor(Function() Not gbStu.InGame), "the teacher resigns")
+            Assert.False(gbIcon.InGame)
+            Assert.True(kf.LoadFile(gbIcon.KifuPath, True, False))
+            Assert.StartsWith("B+R", kf.KifuObj.RE)
+            Assert.Equal("B+R", gbStu.KifuObj.RE)
         End Using
     End Sub
 
@@ -233,6 +280,128 @@ Public Class ClassroomGameTests
             ' 講義を閉じると生徒の講義も終わる
             lecture.Close()
             Assert.True(WaitFor(Function() Not gbStu.InLecture), "the lecture ends")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub QuestionAndAnswerBoards()
+        Using room As New Classroom("一郎")
+            Dim stu As frmMainStu = Join(room, 0)
+            Dim btnQA As Button = Ctl(Of Button)(stu, "btnQAGoban")
+            Assert.True(WaitFor(Function() btnQA.Visible), "the video link (CNF) enables Q&A")
+
+            ' 生徒は検討盤で一手打って提出する。生徒の Q&A 画面から先生の受信盤に届き、「検討」が点滅する
+            Ctl(Of Button)(stu, "btnKento").PerformClick()
+            Dim review As dlgKifuRef = Application.OpenForms.OfType(Of dlgKifuRef)().Single()
+            ClickBoard(Board(review, "Goban1"), 4, 4)
+            Press(Board(review, "Goban1"), "提出")
+            Dim qaStu As frmInteractive = stu.FrmKento
+            Dim stuInfo As data.model.InfoUser = CType(Ctl(Of Control)(room.Teacher, "pnlGoban").Controls.OfType(Of Goban)().Single().Student, data.model.InfoUser)
+            Dim qaTea As frmInteractive = stuInfo.KentoGoban
+            Assert.True(WaitFor(Function() Board(qaTea, "gbnReceive").KifuObj.IsOnboard(New Point(4, 4))), "the student's board reaches the teacher")
+            Assert.True(stuInfo.Kento)
+
+            ' 先生が「検討」で開き、受信盤を提出して自分の盤に写し、一手とラベルを足す。生徒の受信盤に届く
+            Dim grd As DataGridView = Ctl(Of DataGridView)(room.Teacher, "grdStu")
+            ClickCell(grd, grd.Columns("colKento").Index, 0)
+            Assert.True(qaTea.Visible)
+            Press(Board(qaTea, "gbnReceive"), "提出")
+            ClickBoard(Board(qaTea, "gbnSend"), 5, 5)
+            ClickBoard(Board(qaTea, "gbnSend"), 6, 6, MouseButtons.Right)
+            Assert.True(WaitFor(Function() Board(qaStu, "gbnReceive").KifuObj.IsOnboard(New Point(5, 5)) AndAlso Labels(Board(qaStu, "gbnReceive")) = "0606A"), "the teacher's board reaches the student")
+            Assert.True(Board(qaStu, "gbnReceive").KifuObj.IsOnboard(New Point(4, 4)))
+
+            ' 生徒の一手とラベルも先生に届き、両方の受信盤が Q&A 中になる
+            ClickBoard(Board(qaStu, "gbnSend"), 7, 7)
+            ClickBoard(Board(qaStu, "gbnSend"), 8, 8, MouseButtons.Right)
+            Assert.True(WaitFor(Function() Board(qaTea, "gbnReceive").KifuObj.IsOnboard(New Point(7, 7)) AndAlso Labels(Board(qaTea, "gbnReceive")) = "0808A"), "the student's move reaches the teacher")
+            Assert.True(WaitFor(Function() Board(qaTea, "gbnReceive").InLecture AndAlso Board(qaStu, "gbnReceive").InLecture), "both sides sync")
+
+            ' Q&A の終わりは画面の最小化 (WindowState) で送られるが、ウィンドウマネージャのない Xvfb では最小化できないので試せない
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GameRecords()
+        Using room As New Classroom("一郎")
+            Dim classId As String = room.Data.Classes(0).strID
+            WriteRecord(room, classId, "20240401180000.sgf", "B+R", 3)
+            WriteRecord(room, "JPA200001010001", "20000101180000.sgf", "W+2.5", 4)
+            Dim stu As frmMainStu = Join(room, 0)
+
+            ' 生徒の棋譜のタブはクラスごと。今のクラスが選ばれ、もう一つのクラスを選ぶとその棋譜が並ぶ
+            Ctl(Of TabControl)(stu, "tabMain").SelectedIndex = 2
+            Dim tabs As TabControl = Ctl(Of TabControl)(stu, "tabKifu")
+            Dim grdStuKifu As DataGridView = Ctl(Of DataGridView)(stu, "grdKifu")
+            Assert.Equal({"JPA200001010001", classId}, tabs.TabPages.Cast(Of TabPage)().Select(Function(t) t.Text).OrderBy(Function(t) t).ToArray())
+            Assert.Equal(classId, tabs.SelectedTab.Text)
+            Assert.Equal("B+R", grdStuKifu.Rows.Cast(Of DataGridViewRow)().Single().Cells("colRes").Value)
+            tabs.SelectedIndex = tabs.TabPages.Cast(Of TabPage)().ToList().FindIndex(Function(t) t.Text <> classId)
+            Assert.Equal("W+2.5", grdStuKifu.Rows.Cast(Of DataGridViewRow)().Single().Cells("colRes").Value)
+
+            ' 「参照」で検討画面が開き、右クリックでラベル A、B、Ctrl+X で消える
+            ClickCell(grdStuKifu, grdStuKifu.Columns("colRef").Index, 0)
+            Dim review As dlgKifuRef = Application.OpenForms.OfType(Of dlgKifuRef)().Single()
+            Dim gbReview As Goban = Board(review, "Goban1")
+            Assert.True(WaitFor(Function() gbReview.KifuObj.IsOnboard(New Point(4, 4))), "the record opens for review")
+            ClickBoard(gbReview, 10, 10, MouseButtons.Right)
+            ClickBoard(gbReview, 11, 10, MouseButtons.Right)
+            Assert.Equal("1010A1110B", Labels(gbReview))
+            PressKeys(review, Keys.Control Or Keys.X)
+            Assert.Equal("", Labels(gbReview))
+
+            ' 先生の「詳細」: 生徒の情報とこのクラスの棋譜。参照で検討画面、講義で棋譜の講義が生徒に届く
+            Dim grd As DataGridView = Ctl(Of DataGridView)(room.Teacher, "grdStu")
+            Dim seen As New List(Of String)
+            Answer(Of dlgKifuRef)(Sub(r)
+                                      WaitFor(Function() Board(r, "Goban1").KifuObj.ShowCnt = 1)
+                                      seen.Add("ref " & Board(r, "Goban1").KifuObj.IsOnboard(New Point(3, 3)).ToString())
+                                      r.Close()
+                                  End Sub)
+            Answer(Of dlgStuDetail)(Sub(d)
+                                        Dim g As DataGridView = Ctl(Of DataGridView)(d, "grdKifu")
+                                        seen.Add(Ctl(Of Label)(d, "lblNameV").Text & " " & Ctl(Of Label)(d, "lblRankV").Text & " " & g.Rows.Count & " " & CStr(g.Rows(0).Cells("colRes").Value))
+                                        ClickCell(g, g.Columns("colRef").Index, 0)
+                                        ClickCell(g, g.Columns("colLecture").Index, 0)
+                                    End Sub)
+            ClickCell(grd, grd.Columns("colDetail").Index, 0)
+            Assert.Equal({"一郎 5級 1 B+R", "ref True"}, seen.ToArray())
+            Dim gbLecture As Goban = Board(stu, "gbnLecture")
+            Assert.True(WaitFor(Function() gbLecture.KifuObj.IsOnboard(New Point(3, 3))), "a lecture on the record")
+            Assert.True(gbLecture.InLecture)
+
+            ' 「検討」(生徒がオンラインのとき出る) で棋譜が先生の Q&A 画面に載り、生徒の受信盤に届く
+            Assert.True(WaitFor(Function() Ctl(Of Button)(stu, "btnQAGoban").Visible), "CNF")
+            Answer(Of dlgStuDetail)(Sub(d)
+                                        Dim g As DataGridView = Ctl(Of DataGridView)(d, "grdKifu")
+                                        WaitFor(Function() CStr(g.Rows(0).Cells("colKento").Value) = Res("dlgStuDetail_grdKifu_ColKento"))
+                                        ClickCell(g, g.Columns("colKento").Index, 0)
+                                    End Sub)
+            ClickCell(grd, grd.Columns("colDetail").Index, 0)
+            Assert.True(WaitFor(Function() Board(stu.FrmKento, "gbnReceive").KifuObj.IsOnboard(New Point(3, 3))), "Q&A on the record")
+        End Using
+    End Sub
+
+    ' 自由な検討盤: 先生の「検討」は空の盤、講義盤の検討ボタンは今の局面の写しを開く (写しに打っても元の盤は変わらない)
+    <Fact>
+    Public Sub FreeReviewBoard()
+        Using room As New Classroom("一郎")
+            Ctl(Of Button)(room.Teacher, "btnKento").PerformClick()
+            Dim empty As dlgKifuRef = Application.OpenForms.OfType(Of dlgKifuRef)().Single()
+            Assert.Equal(0, Board(empty, "Goban1").KifuObj.ShowCnt)
+
+            Ctl(Of Button)(room.Teacher, "btnLecture").PerformClick()
+            Dim gbLecture As Goban = Board(Application.OpenForms.OfType(Of dlgLecture)().Single(), "Goban1")
+            ClickBoard(gbLecture, 4, 4)
+            ClickBoard(gbLecture, 16, 16)
+            Press(gbLecture, "検討")
+            Dim copy As dlgKifuRef = Application.OpenForms.OfType(Of dlgKifuRef)().Except({empty}).Single()
+            Dim gbCopy As Goban = Board(copy, "Goban1")
+            Assert.True(WaitFor(Function() gbCopy.KifuObj.ShowCnt = 2), "the copy opens")
+            Assert.True(gbCopy.KifuObj.IsOnboard(New Point(16, 16)))
+            ClickBoard(gbCopy, 10, 10)
+            Assert.Equal(3, gbCopy.KifuObj.ShowCnt)
+            Assert.Equal(2, gbLecture.KifuObj.ShowCnt)
         End Using
     End Sub
 
