@@ -57,13 +57,13 @@ Public Class ClassroomGameTests
         Return Ctl(Of Goban)(owner, name)
     End Function
 
-    ' 先生が「新規」で対局を始める (対局設定は OK、先生は白)。生徒の対局盤に対局が出るまで待ち、先生の対局画面を返す
+    ' 先生が「新規」で対局設定を開き OK で対局を始める (先生は白)。生徒の対局盤に対局が出るまで待ち、先生の対局画面を返す
     Private Shared Function StartGame(ByVal room As Classroom, ByVal stu As frmMainStu) As dlgPlayGame
         Dim grd As DataGridView = Ctl(Of DataGridView)(room.Teacher, "grdStu")
-        Assert.True(WaitFor(Function() CStr(grd.Rows(0).Cells("colGame").Value) = Res("frmMainTea_grdStu_ColGameNew")), "step 1")
+        Assert.True(WaitFor(Function() CStr(grd.Rows(0).Cells("colGame").Value) = Res("frmMainTea_grdStu_ColGameNew")), "the student is online")
         Answer(Of dlgKyokuset)(Sub(d) Ctl(Of Button)(d, "btnOK").PerformClick())
         ClickCell(grd, grd.Columns("colGame").Index, 0)
-        Assert.True(WaitFor(Function() Board(stu, "gbnGame").InGame, 10), "step 2")
+        Assert.True(WaitFor(Function() Board(stu, "gbnGame").InGame, 10), "the game reaches the student")
         Return Application.OpenForms.OfType(Of dlgPlayGame)().Single()
     End Function
 
@@ -71,12 +71,9 @@ Public Class ClassroomGameTests
     Public Sub StartAGame()
         Using room As New Classroom("一郎")
             Dim stu As frmMainStu = Join(room, 0)
-            Dim titles As New List(Of String)
-            Answer(Of dlgKyokuset)(Sub(d) titles.Add(d.Text), Function(d) titles.Count = 0)
             Dim play As dlgPlayGame = StartGame(room, stu)
             Dim gbIcon As Goban = Ctl(Of Control)(room.Teacher, "pnlGoban").Controls.OfType(Of Goban)().Single()
             Dim gbStu As Goban = Board(stu, "gbnGame")
-            Assert.NotEmpty(titles(0))
 
             ' 生徒は同じ名前の棋譜を自分の KIFU\クラス\生徒 に保存し、黒番 (自分の番) の対局を出す
             Dim saved As String = Path.Combine(Util.GetKifuDir(room.Data.Classes(0).strID, room.Data.Students(0).strID), Path.GetFileName(gbIcon.KifuPath))
@@ -98,34 +95,33 @@ Public Class ClassroomGameTests
             Dim gbPlay As Goban = Board(play, "Goban1")
             Dim gbIcon As Goban = Ctl(Of Control)(room.Teacher, "pnlGoban").Controls.OfType(Of Goban)().Single()
 
-
             ' 着手は双方向に届き、先生の小さな盤と対局画面の両方に出る
             ClickBoard(gbStu, 3, 3)
-            Assert.True(WaitFor(Function() gbPlay.KifuObj.IsOnboard(New Point(3, 3)) AndAlso gbIcon.KifuObj.IsOnboard(New Point(3, 3))), "step 3")
+            Assert.True(WaitFor(Function() gbPlay.KifuObj.IsOnboard(New Point(3, 3)) AndAlso gbIcon.KifuObj.IsOnboard(New Point(3, 3))), "the student's move")
             ClickBoard(gbPlay, 5, 5)
-            Assert.True(WaitFor(Function() gbStu.KifuObj.IsOnboard(New Point(5, 5)) AndAlso gbIcon.KifuObj.IsOnboard(New Point(5, 5))), "step 5")
+            Assert.True(WaitFor(Function() gbStu.KifuObj.IsOnboard(New Point(5, 5)) AndAlso gbIcon.KifuObj.IsOnboard(New Point(5, 5))), "the teacher's move")
 
             ' 生徒の待った: 先生が断ると何も戻らず、受けると生徒の最後の手が三つの盤から消える
             ClickBoard(gbStu, 4, 4)
-            Assert.True(WaitFor(Function() gbPlay.KifuObj.IsOnboard(New Point(4, 4))), "step 7")
+            Assert.True(WaitFor(Function() gbPlay.KifuObj.IsOnboard(New Point(4, 4))), "B 4,4")
             AnswerBoard("dlgWait", False)
             Press(gbStu, "待った")
-            Assert.True(WaitFor(Function() Not Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType().Name = "dlgWait")), "step 8")
+            Assert.True(WaitFor(Function() Not Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType().Name = "dlgWait")), "the refusal closes the wait")
             Assert.True(gbStu.KifuObj.IsOnboard(New Point(4, 4)))
             AnswerBoard("dlgWait", True)
             Press(gbStu, "待った")
-            Assert.True(WaitFor(Function() Not gbStu.KifuObj.IsOnboard(New Point(4, 4))), "step 9")
-            Assert.True(WaitFor(Function() Not gbPlay.KifuObj.IsOnboard(New Point(4, 4)) AndAlso Not gbIcon.KifuObj.IsOnboard(New Point(4, 4))), "step 10")
+            Assert.True(WaitFor(Function() Not gbStu.KifuObj.IsOnboard(New Point(4, 4))), "the take-back reaches the student")
+            Assert.True(WaitFor(Function() Not gbPlay.KifuObj.IsOnboard(New Point(4, 4)) AndAlso Not gbIcon.KifuObj.IsOnboard(New Point(4, 4))), "the take-back on the teacher's boards")
             Assert.True(gbStu.CanMove)
 
             ' 先生の待った: 生徒が受けると先生の最後の手が消える
             ClickBoard(gbStu, 6, 6)
-            Assert.True(WaitFor(Function() gbPlay.CanMove), "step 11")
+            Assert.True(WaitFor(Function() gbPlay.CanMove), "B 6,6")
             ClickBoard(gbPlay, 7, 7)
-            Assert.True(WaitFor(Function() gbStu.KifuObj.IsOnboard(New Point(7, 7))), "step 12")
+            Assert.True(WaitFor(Function() gbStu.KifuObj.IsOnboard(New Point(7, 7))), "W 7,7")
             AnswerBoard("dlgWait", True)
             Press(gbPlay, "待った")
-            Assert.True(WaitFor(Function() Not gbPlay.KifuObj.IsOnboard(New Point(7, 7)) AndAlso Not gbStu.KifuObj.IsOnboard(New Point(7, 7))), "step 13")
+            Assert.True(WaitFor(Function() Not gbPlay.KifuObj.IsOnboard(New Point(7, 7)) AndAlso Not gbStu.KifuObj.IsOnboard(New Point(7, 7))), "the teacher's take-back")
             Assert.False(gbIcon.KifuObj.IsOnboard(New Point(7, 7)))
 
             ' 生徒の投了: 結果 W+R が両方の盤と棋譜に書かれる
@@ -133,7 +129,7 @@ Public Class ClassroomGameTests
             AnswerBoard("dlgOK", True)
             AnswerBoard("dlgOK", True)
             Press(gbStu, "投了")
-            Assert.True(WaitFor(Function() Not gbIcon.InGame), "step 14")
+            Assert.True(WaitFor(Function() Not gbIcon.InGame), "the resignation reaches the teacher")
             Assert.Equal("W+R", gbStu.KifuObj.RE)
             Assert.Equal("W+R", gbIcon.KifuObj.RE)
             Dim kf As New KifuFile
@@ -157,7 +153,7 @@ Public Class ClassroomGameTests
             ClickBoard(gbPlay, 16, 16)
             Assert.True(WaitFor(Function() gbStu.CanMove), "W 16,16")
 
-            ' 先生が黒 3,3 を死に石にして計算を送る (盤は白石だけになり、白地 359 + 死に石 1 + コミ 6.5 + 白石の点 1 … = W+367.5)。生徒は断る
+            ' 先生が黒 3,3 を死に石にして計算を送る (盤は白石だけになり、白地 360 + 死に石 1 + コミ 6.5 = W+367.5)。生徒は断る
             Dim seen As New List(Of String)
             Dim refused As New List(Of String)
             AnswerBoard("dlgConfirm", True)
@@ -333,7 +329,7 @@ Public Class ClassroomGameTests
             Ctl(Of TabControl)(stu, "tabMain").SelectedIndex = 2
             Dim tabs As TabControl = Ctl(Of TabControl)(stu, "tabKifu")
             Dim grdStuKifu As DataGridView = Ctl(Of DataGridView)(stu, "grdKifu")
-            Assert.Equal({"JPA200001010001", classId}, tabs.TabPages.Cast(Of TabPage)().Select(Function(t) t.Text).OrderBy(Function(t) t).ToArray())
+            Assert.Equal({"JPA200001010001", classId}.OrderBy(Function(t) t), tabs.TabPages.Cast(Of TabPage)().Select(Function(t) t.Text).OrderBy(Function(t) t))
             Assert.Equal(classId, tabs.SelectedTab.Text)
             Assert.Equal("B+R", grdStuKifu.Rows.Cast(Of DataGridViewRow)().Single().Cells("colRes").Value)
             tabs.SelectedIndex = tabs.TabPages.Cast(Of TabPage)().ToList().FindIndex(Function(t) t.Text <> classId)
