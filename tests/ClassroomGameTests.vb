@@ -20,13 +20,6 @@ Public Class ClassroomGameTests
         gb.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)().Single(Function(b) b.Text = text).PerformClick()
     End Sub
 
-    ' 生徒 idx がログインし、講師の授業情報が届くまで待つ (接続は 10 秒周期、最初の CHK はその後 5 秒以内なので 20 秒まで)
-    Private Shared Function Join(ByVal room As Classroom, ByVal idx As Integer) As frmMainStu
-        Dim stu As frmMainStu = room.Login(idx)
-        Assert.True(WaitFor(Function() stu.Text.Contains(room.Data.Classes(0).strID), 20), "the teacher admits " & room.Data.Students(idx).strFullName)
-        Return stu
-    End Function
-
     ' フォームでキーを押す (KeyPreview のフォームが受けるのと同じ OnKeyDown)
     Private Shared Sub PressKeys(ByVal frm As Form, ByVal keys As Keys)
         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
@@ -70,7 +63,7 @@ Public Class ClassroomGameTests
     <Fact>
     Public Sub StartAGame()
         Using room As New Classroom("一郎")
-            Dim stu As frmMainStu = Join(room, 0)
+            Dim stu As frmMainStu = room.Join(0)
             Dim play As dlgPlayGame = StartGame(room, stu)
             Dim gbIcon As Goban = Ctl(Of Control)(room.Teacher, "pnlGoban").Controls.OfType(Of Goban)().Single()
             Dim gbStu As Goban = Board(stu, "gbnGame")
@@ -89,7 +82,7 @@ Public Class ClassroomGameTests
     <Fact>
     Public Sub PlayAGame()
         Using room As New Classroom("一郎")
-            Dim stu As frmMainStu = Join(room, 0)
+            Dim stu As frmMainStu = room.Join(0)
             Dim play As dlgPlayGame = StartGame(room, stu)
             Dim gbStu As Goban = Board(stu, "gbnGame")
             Dim gbPlay As Goban = Board(play, "Goban1")
@@ -143,7 +136,7 @@ Public Class ClassroomGameTests
     <Fact>
     Public Sub CountingIsRefusedThenAgreed()
         Using room As New Classroom("一郎")
-            Dim stu As frmMainStu = Join(room, 0)
+            Dim stu As frmMainStu = room.Join(0)
             Dim play As dlgPlayGame = StartGame(room, stu)
             Dim gbStu As Goban = Board(stu, "gbnGame")
             Dim gbPlay As Goban = Board(play, "Goban1")
@@ -188,7 +181,7 @@ Public Class ClassroomGameTests
     <Fact>
     Public Sub TerminateAndContinueAGame()
         Using room As New Classroom("一郎")
-            Dim stu As frmMainStu = Join(room, 0)
+            Dim stu As frmMainStu = room.Join(0)
             Dim play As dlgPlayGame = StartGame(room, stu)
             Dim gbStu As Goban = Board(stu, "gbnGame")
             Dim gbPlay As Goban = Board(play, "Goban1")
@@ -282,7 +275,7 @@ Public Class ClassroomGameTests
     <Fact>
     Public Sub QuestionAndAnswerBoards()
         Using room As New Classroom("一郎")
-            Dim stu As frmMainStu = Join(room, 0)
+            Dim stu As frmMainStu = room.Join(0)
             Dim btnQA As Button = Ctl(Of Button)(stu, "btnQAGoban")
             Assert.True(WaitFor(Function() btnQA.Visible), "the video link (CNF) enables Q&A")
 
@@ -323,7 +316,7 @@ Public Class ClassroomGameTests
             Dim classId As String = room.Data.Classes(0).strID
             WriteRecord(room, classId, "20240401180000.sgf", "B+R", 3)
             WriteRecord(room, "JPA200001010001", "20000101180000.sgf", "W+2.5", 4)
-            Dim stu As frmMainStu = Join(room, 0)
+            Dim stu As frmMainStu = room.Join(0)
 
             ' 生徒の棋譜のタブはクラスごと。今のクラスが選ばれ、もう一つのクラスを選ぶとその棋譜が並ぶ
             Ctl(Of TabControl)(stu, "tabMain").SelectedIndex = 2

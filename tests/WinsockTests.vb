@@ -2,6 +2,7 @@ Imports System.Net
 Imports System.Net.Sockets
 Imports System.Threading
 Imports WinsockCtrl
+Imports dravolia
 Imports Xunit
 Imports Tests.FormDriver
 
@@ -14,19 +15,20 @@ Public Class WinsockTests
             Dim uiThread As Integer = Thread.CurrentThread.ManagedThreadId
             Dim threads As New List(Of Integer)
             Dim teacher As Winsock = Nothing
-            Dim received As New List(Of Byte)
+            Dim stream As BaseStream = Nothing
             Dim listen As New Winsock
             AddHandler listen.ConnectionRequest,
                 Sub(sender As Winsock, requestID As Socket)
-                    teacher = New Winsock   ' frmMainTea と同じく接続ごとに作る
+                    teacher = New Winsock   ' frmMainTea と同じく接続ごとに作り、BaseStream に受信をためる
                     AddHandler teacher.DataArrival,
                         Sub(s As Winsock, total As Integer)
                             threads.Add(Thread.CurrentThread.ManagedThreadId)
                             Dim buf As Byte() = New Byte(0) {}
                             s.GetData(buf)
-                            received.AddRange(buf)
+                            CType(s.BaseStream, BaseStream).Append(buf, buf.Length)
                         End Sub
                     teacher.Accept(requestID)
+                    stream = New BaseStream(teacher)
                 End Sub
             listen.LocalPort = FreePort()
             listen.Listen()
@@ -41,17 +43,20 @@ Public Class WinsockTests
                     disconnected = True
                 End Sub
             student.Connect("127.0.0.1", listen.LocalPort)
-            Assert.True(WaitFor(Function() connected AndAlso teacher IsNot Nothing AndAlso teacher.IsConnected))
+            Assert.True(WaitFor(Function() connected AndAlso teacher IsNot Nothing AndAlso teacher.IsConnected), "connected")
 
-            ' 枠付きの電文 (52 byte のヘッダ + 本文)。dravolia が組めたら TransData と BaseStream.Send に替える
-            Dim body As Byte() = Text.Encoding.UTF8.GetBytes(New String("碁"c, 5000))
-            Dim msg(52 + body.Length - 1) As Byte
-            msg(0) = &HFF
-            BitConverter.GetBytes(msg.Length).CopyTo(msg, 1)
-            body.CopyTo(msg, 52)
-            student.Send(msg)
-            Assert.True(WaitFor(Function() received.Count >= msg.Length))
-            Assert.Equal(msg, received.ToArray())
+            ' 生徒のチャット電文 (52 byte のヘッダ + 本文) が先生の BaseStream で一通そろって読める
+            Dim text As New String("碁"c, 5000)
+            Dim dt As New TransDataChat(New BaseStream(student), True)
+            dt.SetFieldType(DataType.CHT)
+            dt.SetMessage(text)
+            CType(student.BaseStream, BaseStream).Send(dt)
+            Dim got As TransData = Nothing
+            Assert.True(WaitFor(Function()
+                                    got = If(got, stream.ParserData())
+                                    Return got IsNot Nothing
+                                End Function), "the message arrives")
+            Assert.Equal(text, CType(got, TransDataChat).GetMessage())
             Assert.All(threads, Sub(id) Assert.Equal(uiThread, id))
 
             teacher.Close()
