@@ -306,7 +306,9 @@ Public Class ClassroomGameTests
             Assert.True(WaitFor(Function() Board(qaTea, "gbnReceive").KifuObj.IsOnboard(New Point(7, 7)) AndAlso Labels(Board(qaTea, "gbnReceive")) = "0808A"), "the student's move reaches the teacher")
             Assert.True(WaitFor(Function() Board(qaTea, "gbnReceive").InLecture AndAlso Board(qaStu, "gbnReceive").InLecture), "both sides sync")
 
-            ' Q&A の終わりは画面の最小化 (WindowState) で送られるが、ウィンドウマネージャのない Xvfb では最小化できないので試せない
+            ' 先生が Q&A 画面を閉じる(最小化する)と、生徒の受信盤の Q&A が終わる
+            Ctl(Of Button)(qaTea, "btnCancel").PerformClick()
+            Assert.True(WaitFor(Function() Not Board(qaStu, "gbnReceive").InLecture, 5), "the Q&A ends")
         End Using
     End Sub
 
