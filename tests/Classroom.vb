@@ -69,6 +69,11 @@ Public Class Classroom
         Return stu
     End Function
 
+    ''' <summary>講師の画面にある生徒の小さな盤(生徒がひとりのクラス)</summary>
+    Public Function Thumbnail() As GobanCtrl.Goban
+        Return Ctl(Of Control)(Teacher, "pnlGoban").Controls.OfType(Of GobanCtrl.Goban)().Single()
+    End Function
+
     Private Shared Sub Assert(ByVal cond As Boolean, ByVal what As String)
         If Not cond Then Throw New Exception("timed out: " & what)
     End Sub

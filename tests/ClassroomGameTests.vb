@@ -65,7 +65,7 @@ Public Class ClassroomGameTests
         Using room As New Classroom("一郎")
             Dim stu As frmMainStu = room.Join(0)
             Dim play As dlgPlayGame = StartGame(room, stu)
-            Dim gbIcon As Goban = Ctl(Of Control)(room.Teacher, "pnlGoban").Controls.OfType(Of Goban)().Single()
+            Dim gbIcon As Goban = room.Thumbnail()
             Dim gbStu As Goban = Board(stu, "gbnGame")
 
             ' 生徒は同じ名前の棋譜を自分の KIFU\クラス\生徒 に保存し、黒番 (自分の番) の対局を出す
@@ -86,7 +86,7 @@ Public Class ClassroomGameTests
             Dim play As dlgPlayGame = StartGame(room, stu)
             Dim gbStu As Goban = Board(stu, "gbnGame")
             Dim gbPlay As Goban = Board(play, "Goban1")
-            Dim gbIcon As Goban = Ctl(Of Control)(room.Teacher, "pnlGoban").Controls.OfType(Of Goban)().Single()
+            Dim gbIcon As Goban = room.Thumbnail()
 
             ' 着手は双方向に届き、先生の小さな盤と対局画面の両方に出る
             ClickBoard(gbStu, 3, 3)
@@ -140,7 +140,7 @@ Public Class ClassroomGameTests
             Dim play As dlgPlayGame = StartGame(room, stu)
             Dim gbStu As Goban = Board(stu, "gbnGame")
             Dim gbPlay As Goban = Board(play, "Goban1")
-            Dim gbIcon As Goban = Ctl(Of Control)(room.Teacher, "pnlGoban").Controls.OfType(Of Goban)().Single()
+            Dim gbIcon As Goban = room.Thumbnail()
             ClickBoard(gbStu, 3, 3)
             Assert.True(WaitFor(Function() gbPlay.CanMove), "B 3,3")
             ClickBoard(gbPlay, 16, 16)
@@ -185,7 +185,7 @@ Public Class ClassroomGameTests
             Dim play As dlgPlayGame = StartGame(room, stu)
             Dim gbStu As Goban = Board(stu, "gbnGame")
             Dim gbPlay As Goban = Board(play, "Goban1")
-            Dim gbIcon As Goban = Ctl(Of Control)(room.Teacher, "pnlGoban").Controls.OfType(Of Goban)().Single()
+            Dim gbIcon As Goban = room.Thumbnail()
             Dim grd As DataGridView = Ctl(Of DataGridView)(room.Teacher, "grdStu")
             ClickBoard(gbStu, 3, 3)
             Assert.True(WaitFor(Function() gbPlay.CanMove), "B 3,3")
@@ -285,7 +285,7 @@ Public Class ClassroomGameTests
             ClickBoard(Board(review, "Goban1"), 4, 4)
             Press(Board(review, "Goban1"), "提出")
             Dim qaStu As frmInteractive = stu.FrmKento
-            Dim stuInfo As data.model.InfoUser = CType(Ctl(Of Control)(room.Teacher, "pnlGoban").Controls.OfType(Of Goban)().Single().Student, data.model.InfoUser)
+            Dim stuInfo As data.model.InfoUser = CType(room.Thumbnail().Student, data.model.InfoUser)
             Dim qaTea As frmInteractive = stuInfo.KentoGoban
             Assert.True(WaitFor(Function() Board(qaTea, "gbnReceive").KifuObj.IsOnboard(New Point(4, 4))), "the student's board reaches the teacher")
             Assert.True(stuInfo.Kento)

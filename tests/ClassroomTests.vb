@@ -338,7 +338,7 @@ Public Class ClassroomTests
         End Using
         Dim styled As String = Path.Combine(Util.GetStyleDir(), "h8_board.png")
         Using keep As New KeepSettings, room As New Classroom("一郎")
-            Dim thumb As Goban = Ctl(Of TableLayoutPanel)(room.Teacher, "pnlGoban").Controls.OfType(Of Goban)().Single()
+            Dim thumb As Goban = room.Thumbnail()
             Dim seen As New List(Of Object)
             Answer(Of dlgTeacherSet)(Sub(d)
                                          Answer(Of dlgGobanSet)(Sub(g)
