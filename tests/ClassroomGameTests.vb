@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports dravolia
 Imports dravolia.common
 Imports GobanCtrl
@@ -309,6 +310,17 @@ Public Class ClassroomGameTests
             ' 先生が Q&A 画面を閉じる(最小化する)と、生徒の受信盤の Q&A が終わる
             Ctl(Of Button)(qaTea, "btnCancel").PerformClick()
             Assert.True(WaitFor(Function() Not Board(qaStu, "gbnReceive").InLecture, 5), "the Q&A ends")
+
+            ' 閉じるボタン(×: Mono の X11 ドライバーは WM_CLOSE にして渡す)では閉じず、「検討」でまた開く
+            GetType(Form).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(qaTea, {Message.Create(qaTea.Handle, &H10, IntPtr.Zero, IntPtr.Zero)})
+            Application.DoEvents()
+            ClickCell(grd, grd.Columns("colKento").Index, 0)
+            Assert.True(qaTea.Visible)
+
+            ' 退室ではプログラムが Q&A 画面を閉じる
+            AnswerConfirm(New List(Of String))
+            Ctl(Of Button)(stu, "btnLeave").PerformClick()
+            Assert.True(qaStu.IsDisposed)
         End Using
     End Sub
 

@@ -100,15 +100,6 @@ Public Class ClassroomTests
                         End Sub, Function(f) f.Text = "Color")
     End Sub
 
-    ''' <summary>次に開くファイルの画面(Mono の OpenFileDialog)で「File name:」に path を書いて Open を押す</summary>
-    Private Shared Sub AnswerFile(ByVal path As String)
-        Answer(Of Form)(Sub(f)
-                            Dim lbl As Label = f.Controls.OfType(Of Label)().Single(Function(l) l.Text = "File name:")
-                            f.Controls.OfType(Of ComboBox)().OrderBy(Function(t) Math.Abs(t.Top - lbl.Top)).First().Text = path
-                            f.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Open").PerformClick()
-                        End Sub, Function(f) f.Text = "Open")
-    End Sub
-
     ' 入室: クラスの「入室」で教室が開き、クラス・生徒・講師を示し、3579 で待ち受け、ビデオの補助プログラムを起動する
     <Fact>
     Public Sub TeacherEntersTheClass()
@@ -347,7 +338,7 @@ Public Class ClassroomTests
                                                                     Ctl(Of Button)(g, "btnBackColor").PerformClick()
                                                                     seen.Add(BoardColor(preview).ToArgb())
                                                                     Ctl(Of CheckBox)(g, "chkBackImage").Checked = True
-                                                                    AnswerFile(png)
+                                                                    PickFile(g, "OpenFileDialog1", png)
                                                                     Ctl(Of Button)(g, "btnBackImage").PerformClick()
                                                                     seen.Add(BoardColor(preview).ToArgb())
                                                                     Ctl(Of CheckBox)(g, "chkStoneImage").Checked = True
@@ -422,8 +413,8 @@ Public Class ClassroomTests
             Assert.True(tea.IsDisposed)
             Assert.Equal({Res("frmMainStu_dlgConfirm_Leave"), Res("frmMainTea_dlgConfirm_Leave")}, msgs)
             Assert.False(Answers(Constant.PORT_COMM))
-            ' VelraLor は Load と tmVideo で二度起動される。Mono では CleanProcess が一つ目を名前で見つけられず、それが残る(ホストの違い)
-            Assert.True(WaitFor(Function() Pids(Constant.PRC_IGCSENDER).Concat(Pids(Constant.PRC_LORBEVIA)).Count() = 0, 3))
+            ' VelraLor は Load と tmVideo で二度起動され、二度目が一つ目を止める。退室で二つ目も止まる
+            Assert.True(WaitFor(Function() {Constant.PRC_IGCSENDER, Constant.PRC_LORBEVIA, Constant.PRC_VELRALOR}.All(Function(n) Pids(n).Count = 0), 3))
             Assert.True(WaitFor(Function() room.Startup.Visible, 3))
         End Using
     End Sub

@@ -1,4 +1,5 @@
 Imports System.Configuration
+Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Reflection
@@ -69,6 +70,28 @@ Public Class FormDriver
         tm.Start()
         Return tm
     End Function
+
+    ''' <summary>
+    ''' 次に開く owner のファイル選択画面 dialog でファイルを選ぶ(Mono の画面: ファイル名欄は一番上の素の ComboBox)。
+    ''' 画面は画像の無い空のフォルダで開かせる: Mono の画面は一覧の画像の縮小版を作っている間に開くと止まる(デッドロック)
+    ''' </summary>
+    Public Shared Sub PickFile(ByVal owner As Form, ByVal dialog As String, ByVal fileName As String)
+        Dim dlg As FileDialog = CType(owner.GetType().GetProperty(dialog, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(owner), FileDialog)
+        dlg.InitialDirectory = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "dravolia-tests-empty")).FullName
+        Answer(Of Form)(Sub(d)
+                            Dim all As New List(Of Control)
+                            Dim todo As New Stack(Of Control)({d})
+                            Do While todo.Count > 0
+                                Dim c As Control = todo.Pop()
+                                all.Add(c)
+                                For Each child As Control In c.Controls
+                                    todo.Push(child)
+                                Next
+                            Loop
+                            all.Where(Function(c) c.GetType() Is GetType(ComboBox)).OrderBy(Function(c) c.Top).First().Text = fileName
+                            d.AcceptButton.PerformClick()
+                        End Sub, Function(f) f.GetType().Namespace = "System.Windows.Forms")
+    End Sub
 
     ''' <summary>次の dlgOK で「ＯＫ」を押し、出ていた文言を msgs に足す</summary>
     Public Shared Sub AnswerOK(ByVal msgs As List(Of String))

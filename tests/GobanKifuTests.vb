@@ -31,7 +31,7 @@ Public Class GobanKifuTests
         Assert.Equal(StoneColor.WHITE, k.GetNextColor())
     End Sub
 
-    ' コウは直後に取り返せず、他に一手ずつ打てば取り返せる。囲まれた点でも取れるなら打てる
+    ' コウは直後に取り返せず、他に一手ずつ打てば取り返せる。初手に戻ればコウの点は残らない。囲まれた点でも取れるなら打てる
     <Fact>
     Public Sub KoAndSuicide()
         Dim k As New Kifu(9)
@@ -40,6 +40,9 @@ Public Class GobanKifuTests
         Play(k, 3, 2)
         Assert.Equal(1, k.Agehama(StoneColor.WHITE))
         Assert.False(k.IsMovable(New Point(2, 2)))  ' コウ
+        k.DoNavi(NaviType.MOVE_START)
+        Assert.True(k.IsMovable(New Point(2, 2)))
+        k.DoNavi(NaviType.MOVE_END)
         Play(k, 8, 8, 7, 7)
         Assert.True(k.IsMovable(New Point(2, 2)))
         Play(k, 2, 2)

@@ -89,23 +89,6 @@ Public Class StartScreenTests
         grd.Rows(row).Selected = True
     End Sub
 
-    ' 次のファイル選択画面でファイルを選ぶ(Mono の画面: ファイル名欄は一番上の素の ComboBox)
-    Private Shared Sub PickFile(ByVal file As String)
-        Answer(Of Form)(Sub(d)
-                            Dim all As New List(Of Control)
-                            Dim todo As New Stack(Of Control)({d})
-                            Do While todo.Count > 0
-                                Dim c As Control = todo.Pop()
-                                all.Add(c)
-                                For Each child As Control In c.Controls
-                                    todo.Push(child)
-                                Next
-                            Loop
-                            all.Where(Function(c) c.GetType() Is GetType(ComboBox)).OrderBy(Function(c) c.Top).First().Text = file
-                            d.AcceptButton.PerformClick()
-                        End Sub, Function(f) f.GetType().Namespace = "System.Windows.Forms")
-    End Sub
-
     Private Shared Sub FillMail(ByVal frm As Form, ByVal mail As String, ByVal port As String)
         Ctl(Of TextBox)(frm, "txtEmail").Text = mail
         Ctl(Of TextBox)(frm, "txtServer").Text = "127.0.0.1"
@@ -281,7 +264,7 @@ Public Class StartScreenTests
         Assert.Empty(Saved().Classes.Single().StuIDs)
     End Sub
 
-    ' クラスの作成・編集・削除: 受講生徒を選んで並べ替え、時間割の改行は「｜」で保存される
+    ' クラスの作成・編集・削除: 受講生徒を選んで並べ替え、時間割の改行(CrLf も、Mono の TextBox で打った Lf も)は「｜」で保存される
     <Fact>
     Public Sub Teacher_CreatesEditsAndDeletesClass()
         Dim data As New StandAloneData
@@ -293,14 +276,14 @@ Public Class StartScreenTests
 
         Answer(Of dlgClassSet)(Sub(d)
                                    Ctl(Of TextBox)(d, "txtClassName").Text = "初級"
-                                   Ctl(Of TextBox)(d, "txtTimeTable").Text = "月 10:00" & vbCrLf & "水 10:00"
+                                   Ctl(Of TextBox)(d, "txtTimeTable").Text = "月 10:00" & vbCrLf & "水 10:00" & vbLf & "金 10:00"
                                    SelectRow(Ctl(Of DataGridView)(d, "grdClassStuOut"), 1)
                                    Ctl(Of Button)(d, "btnAdd").PerformClick()
                                    Ctl(Of Button)(d, "btnOK").PerformClick()
                                End Sub)
         ClickCell(grd, 0, 0)
         Dim cls = Saved().Classes.Single()
-        Assert.Equal({"初級", "English", "月 10:00｜水 10:00"}, {cls.strName, cls.strLang, cls.strTimeTable})
+        Assert.Equal({"初級", "English", "月 10:00｜水 10:00｜金 10:00"}, {cls.strName, cls.strLang, cls.strTimeTable})
         Assert.Equal({b.strID}, cls.StuIDs)
         Assert.Equal(Res("frmStartup_grdClass_ColContact"), CStr(grd.Rows(0).Cells("colContact").Value))
 
@@ -369,7 +352,7 @@ Public Class StartScreenTests
             Answer(Of dlgTeaContact)(Sub(d)
                                          Ctl(Of TextBox)(d, "txtSubject").Text = "来週の予定"
                                          Ctl(Of RichTextBox)(d, "rtxBody").Text = "休みです"
-                                         PickFile(attach)
+                                         PickFile(d, "ofdAddFile", attach)
                                          ClickCell(Ctl(Of DataGridView)(d, "grdAttach"), 0, 0)
                                          AnswerOK(msgs)
                                          Ctl(Of Button)(d, "btnSend").PerformClick()

@@ -20,10 +20,12 @@ Public Class Util
     End Function
 
     ''' <summary>
-    ''' 同名のプロセスをすべて終了する
+    ''' 同名のプロセスをすべて終了する。Mono ではどの .NET プログラムもプロセス名が mono なので、
+    ''' コマンドラインの exe 名でも探す
     ''' </summary>
     Public Shared Sub CleanProcess(ByVal strProcessName As String)
-        For Each prc As Process In Process.GetProcessesByName(strProcessName)
+        For Each prc As Process In Process.GetProcessesByName(strProcessName).Concat(
+                Process.GetProcesses().Where(Function(p) strProcessName.Equals(ExeName(p.Id), StringComparison.OrdinalIgnoreCase)))
             Try
                 prc.Kill()
             Catch ex As Exception
@@ -31,6 +33,19 @@ Public Class Util
             End Try
         Next
     End Sub
+
+    ''' <summary>
+    ''' Mono で動くプロセスの exe 名(/proc のコマンドラインで最初の .exe、拡張子なし)。無ければ Nothing
+    ''' </summary>
+    Private Shared Function ExeName(ByVal pid As Integer) As String
+        Try
+            Dim exe As String = File.ReadAllText("/proc/" & pid & "/cmdline").Split(ChrW(0)).FirstOrDefault(
+                Function(a) a.EndsWith(".exe", StringComparison.OrdinalIgnoreCase))
+            Return If(exe Is Nothing, Nothing, Path.GetFileNameWithoutExtension(exe))
+        Catch ex As Exception   ' /proc の無い Windows、または終わったプロセス
+            Return Nothing
+        End Try
+    End Function
 
     ''' <summary>
     ''' 言語番号(Constant.LANG の順)からカルチャ名

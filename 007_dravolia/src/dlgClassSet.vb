@@ -56,9 +56,9 @@ Public Class dlgClassSet
         m_Class.strName = txtClassName.Text
         m_Class.strLang = cmbLanguage.Text
         m_Class.strRank = txtClassRank.Text
-        ' Line breaks are stored as a full-width bar, and Load turns them back. For example, "Mon"
-        ' CrLf "Wed" is stored as "Mon｜Wed".
-        m_Class.strTimeTable = txtTimeTable.Text.Replace(ControlChars.CrLf, "｜")
+        ' Line breaks (CrLf, or the Lf that Mono's TextBox gives) are stored as a full-width bar, and
+        ' Load turns them back. For example, "Mon" CrLf "Wed" is stored as "Mon｜Wed".
+        m_Class.strTimeTable = txtTimeTable.Text.Replace(ControlChars.CrLf, "｜").Replace(ControlChars.Lf, "｜")
 
         'w–]ƒŠƒXƒg‚Ìì¬
         m_Class.StuIDs.Clear()

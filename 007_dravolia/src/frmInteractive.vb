@@ -22,6 +22,7 @@ Public Class frmInteractive
 
   Private Dim _SeqNo As Long
   Private Dim _Label As Integer
+  Private Dim _CloseByProgram As Boolean
 
   ''' <summary>
   ''' The setter captures _Me and _Op from the current Teacher and Student. Set both of them first.
@@ -114,6 +115,19 @@ Public Class frmInteractive
       Return cp
     End Get
   End Property
+
+  ''' <summary>
+  ''' 閉じるのはプログラムから(退室時)だけ。利用者の閉じるボタンは Windows では CS_NOCLOSE で使えず、
+  ''' それを知らない Mono では FormClosing で止める
+  ''' </summary>
+  Public Shadows Sub Close()
+    _CloseByProgram = True
+    MyBase.Close()
+  End Sub
+
+  Private Sub frmInteractive_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+    If e.CloseReason = CloseReason.UserClosing AndAlso Not _CloseByProgram Then e.Cancel = True
+  End Sub
 
   Private Sub frmInteractive_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
     If WindowState = FormWindowState.Minimized Then
