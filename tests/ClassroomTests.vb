@@ -323,8 +323,8 @@ Public Class ClassroomTests
     <Fact>
     Public Sub BoardDesignPreviewsAndRedraws()
         Dim png As String = Path.Combine(Path.GetTempPath(), "h8_board.png")
-        Using bmp As New Bitmap(64, 64)
-            Graphics.FromImage(bmp).Clear(Color.FromArgb(0, 160, 0))
+        Using bmp As New Bitmap(64, 64), g As Graphics = Graphics.FromImage(bmp)
+            g.Clear(Color.FromArgb(0, 160, 0))
             bmp.Save(png, Imaging.ImageFormat.Png)
         End Using
         Dim styled As String = Path.Combine(Util.GetStyleDir(), "h8_board.png")
