@@ -151,6 +151,26 @@ Public Class ClassroomTests
         End Using
     End Sub
 
+    ' 生徒と部外者のつなぎが講師の同じ受信周期(tmSocket)に届いても、部外者は生徒として扱われない
+    <Fact>
+    Public Sub StrangerInTheSameTickAsAStudent()
+        Using room As New Classroom("一郎")
+            room.Data.Students.Add(New StandAloneData.User With {.strFullName = "部外者"})
+            Dim streams As List(Of BaseStream) = CType(GetType(frmMainTea).GetField("s_lstStream", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing), List(Of BaseStream))
+            Dim tmSocket As Timer = CType(Member(room.Teacher, "tmSocket"), Timer)
+            Assert.True(WaitFor(Function() tmSocket.Enabled, 5))    ' tmVideo が受信を始めてから止める
+            tmSocket.Stop()
+            Dim stu As frmMainStu = room.Login(0)
+            Assert.True(WaitFor(Function() streams.Count = 1, 12))
+            Dim stranger As frmMainStu = room.Login(1)
+            Assert.True(WaitFor(Function() streams.Count = 2, 12))
+            Assert.True(WaitFor(Function() streams.All(Function(b) CInt(Member(b, "m_nBufLen")) > 0), 10))  ' 両方の電文が届くまで
+            tmSocket.Start()
+            Assert.True(WaitFor(Function() Admitted(room, stu), 5))
+            Assert.False(Admitted(room, stranger))
+        End Using
+    End Sub
+
     ' つながりの確認: 5 秒ごとの CHK に ACK が返るので続き、何も聞こえない側は MAX_IDLE_CYCLE で切り、生徒はまたつなぐ。
     ' 両側の Q&A 画面も 2 秒ごとに送るので、それは止めて CHK/ACK だけにする
     <Fact>

@@ -423,7 +423,7 @@ Public Class frmMainTea
                         Continue For
                     End If
 
-                    Dim bFound As Boolean
+                    Dim bFound As Boolean = False
                     For idx As Integer = 0 To m_lstStudent.Count - 1
                         If d.GetFieldSender.Equals(m_lstStudent(idx).Id) Then
                             '学生情報通知
