@@ -104,6 +104,12 @@ Public Class GobanKifuTests
         Dim again As New KifuFile
         Assert.True(again.LoadText(text))
         Assert.Equal(text, again.ToString())
+
+        ' 長いコメント(128 文字を超える)の付いた手も落とさない
+        Dim commented As New KifuFile
+        Assert.True(commented.LoadText("(;SZ[9];B[cc]C[" & New String("x"c, 200) & "];W[dd])"))
+        commented.KifuObj.DoNavi(NaviType.MOVE_END)
+        Assert.Equal(2, commented.KifuObj.TESU.Count)
     End Sub
 
     ' ボタンで開くときは Goban.Encode の表示名の文字コードで読む

@@ -184,6 +184,7 @@ Public Class Design
     Select Case c
       Case GobanColor.Goban : BrushGobanTry.Color = _UserColorTry(0)
       Case GobanColor.Active, GobanColor.Inactive
+        PenInactiveTry.Color = _UserColorTry(2) : BrushInactiveTry.Color = _UserColorTry(2)
         If _InactiveView Then
           PenActiveTry.Color = _UserColorTry(2) : BrushActiveTry.Color = _UserColorTry(2)
         Else

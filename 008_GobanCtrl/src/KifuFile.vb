@@ -125,12 +125,12 @@ Public Class KifuFile
         ' Markup, labels, PL, RE, OW, OB and C are removed so that each ';'-separated node holds
         ' only a form Cord2Stone accepts.
         strBody = Regex.Replace(strBody, "((ma)|(cr)|(sq)|(tr))(\[[a-s][a-s]\])+", "", RegexOptions.IgnoreCase)
-        strBody = Regex.Replace(strBody, "lb(\[[a-s][a-s]:[^\]]{0,128}\])+", "", RegexOptions.IgnoreCase)
+        strBody = Regex.Replace(strBody, "lb(\[[a-s][a-s]:[^\]]*\])+", "", RegexOptions.IgnoreCase)
         strBody = Regex.Replace(strBody, "pl\[(b|w)\]", "", RegexOptions.IgnoreCase)
-        strBody = Regex.Replace(strBody, "re\[[^\]]{0,128}\]", "", RegexOptions.IgnoreCase)
-        strBody = Regex.Replace(strBody, "ow\[[^\]]{0,128}\]", "", RegexOptions.IgnoreCase)
-        strBody = Regex.Replace(strBody, "ob\[[^\]]{0,128}\]", "", RegexOptions.IgnoreCase)
-        strBody = Regex.Replace(strBody, "c\[[^\]]{0,128}\]", "", RegexOptions.IgnoreCase)
+        strBody = Regex.Replace(strBody, "re\[[^\]]*\]", "", RegexOptions.IgnoreCase)
+        strBody = Regex.Replace(strBody, "ow\[[^\]]*\]", "", RegexOptions.IgnoreCase)
+        strBody = Regex.Replace(strBody, "ob\[[^\]]*\]", "", RegexOptions.IgnoreCase)
+        strBody = Regex.Replace(strBody, "c\[[^\]]*\]", "", RegexOptions.IgnoreCase)
 
         ' 6. parse move list
         strBody = strBody.Trim()
