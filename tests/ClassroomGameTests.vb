@@ -324,6 +324,32 @@ Public Class ClassroomGameTests
         End Using
     End Sub
 
+    ' 生徒の Q&A 画面ができる前(ビデオのつなぎ CNF の前)に、先生の Q&A 画面から同期・依頼・終了が届いても生徒は落ちない
+    <Fact>
+    Public Sub QuestionAndAnswerBeforeTheStudentsWindow()
+        Using room As New Classroom("一郎")
+            Dim stu As frmMainStu = room.Join(0)
+            Assert.True(WaitFor(Function() stu.FrmKento IsNot Nothing), "the video link (CNF)")
+            stu.FrmKento.Dispose()
+            stu.FrmKento = Nothing
+            Dim errors As New List(Of Exception)
+            Dim onError As Threading.ThreadExceptionEventHandler = Sub(s, e) errors.Add(e.Exception)
+            AddHandler Application.ThreadException, onError
+            Try
+                Dim grd As DataGridView = Ctl(Of DataGridView)(room.Teacher, "grdStu")
+                ClickCell(grd, grd.Columns("colKento").Index, 0)
+                Dim qaTea As frmInteractive = CType(room.Thumbnail().Student, data.model.InfoUser).KentoGoban
+                Board(qaTea, "gbnReceive").InLecture = True     ' 開いた画面は 2 秒ごとに同期を、受信盤が Q&A 中なら 4 秒ごとに依頼を送る
+                WaitFor(Function() errors.Count > 0, 5)
+                Ctl(Of Button)(qaTea, "btnCancel").PerformClick()   ' 最小化した画面は 2 秒ごとに終了を送る
+                WaitFor(Function() errors.Count > 0, 3)
+            Finally
+                RemoveHandler Application.ThreadException, onError
+            End Try
+            Assert.Empty(errors)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub GameRecords()
         Using room As New Classroom("一郎")

@@ -360,6 +360,8 @@ Public Class ClassroomTests
                                                                     Ctl(Of CheckBox)(g, "chkBackImage").Checked = True
                                                                     PickFile(g, "OpenFileDialog1", png)
                                                                     Ctl(Of Button)(g, "btnBackImage").PerformClick()
+                                                                    PickFile(g, "OpenFileDialog1", styled.Replace("\"c, Path.DirectorySeparatorChar))     ' STYLE に写った絵をもう一度選ぶ
+                                                                    seen.Add(Record.Exception(Sub() Ctl(Of Button)(g, "btnBackImage").PerformClick()))
                                                                     seen.Add(BoardColor(preview).ToArgb())
                                                                     Ctl(Of CheckBox)(g, "chkStoneImage").Checked = True
                                                                     Answer(Of dlgStoneImage)(Sub(s)
@@ -377,8 +379,8 @@ Public Class ClassroomTests
                                      End Sub)
             Ctl(Of Button)(room.Teacher, "btnSet").PerformClick()
             Dim green As Integer = Color.FromArgb(0, 160, 0).ToArgb()
-            Assert.Equal(New Object() {Color.FromArgb(10, 20, 30).ToArgb(), green, Constant.GBSTYLE_STONEIMAGES(3)}, seen.Take(3))
-            Assert.NotEqual(green, seen(3))
+            Assert.Equal(New Object() {Color.FromArgb(10, 20, 30).ToArgb(), Nothing, green, Constant.GBSTYLE_STONEIMAGES(3)}, seen.Take(4))
+            Assert.NotEqual(green, seen(4))
             Assert.True(File.Exists(styled))
             Settings.Reload()
             Assert.Equal({"True", "h8_board.png", "True", Constant.GBSTYLE_STONEIMAGES_NAME(3)},

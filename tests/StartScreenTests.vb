@@ -400,9 +400,23 @@ Public Class StartScreenTests
             Dim restored As StandAloneData = StandAloneData.LoadDataFile(backup)
             Assert.Equal("控え", restored.Teacher.strFullName)
             Assert.Equal("控え", Saved().Teacher.strFullName)
+
+            ' データでないファイルは読めずに止まり、今のデータは残る
+            Dim bad As String = Path.Combine(usb, "bad.dravolia")
+            File.WriteAllText(bad, "not data")
+            Assert.Throws(Of InvalidOperationException)(Sub() StandAloneData.LoadDataFile(bad))
+            Assert.Equal("控え", Saved().Teacher.strFullName)
         Finally
             Directory.Delete(usb, True)
         End Try
+    End Sub
+
+    ' UI の外で捕まらなかった例外は、メッセージとスタックを Trace.log に書く(Main が登録する処理)
+    <Fact>
+    Public Sub UnhandledExceptionIsLogged()
+        Dim mark As String = "h15 " & Guid.NewGuid().ToString("N")
+        Program.Application_UnhandledException(Nothing, New UnhandledExceptionEventArgs(New InvalidOperationException(mark), False))
+        Assert.Contains("System.InvalidOperationException: " & mark, File.ReadAllText(Path.Combine(Util.AppPath(), "Trace.log")))
     End Sub
 
     <Fact>

@@ -82,6 +82,21 @@ Public Class VideoTests
         End Using
     End Sub
 
+    ' 送信側のパネルを受信側に切り替えると、送信側が使っていたカメラが空いて、他のパネルが使える
+    <Fact>
+    Public Sub PanelSwitchedToReceiverFreesItsWebcam()
+        dravolia.PanelVedio.VedioDeviceCount = 1
+        Using pnl As New dravolia.PanelVedio
+            pnl.StartVedioSender("127.0.0.1", FreePort(), "KEY", 5000, 10000, True, 0, 3, 10, 30, 500000, 3, False)
+            Assert.Equal(-1, dravolia.PanelVedio.FetchVedioDevice())
+            pnl.StartVedioReceiver("127.0.0.1", FreePort(), "KEY", 5000, 10000, True, False, "囲碁クラブ")
+            Dim freed As Integer = dravolia.PanelVedio.FetchVedioDevice()
+            dravolia.PanelVedio.ReleaseVedioDevice(freed)
+            pnl.StopVedioReceiver()
+            Assert.Equal(0, freed)
+        End Using
+    End Sub
+
     ' 送信側: 14 引数で起動し、後から上がったサーバーへ自分のユーザーとして接続する (先生は両方を同時に起動する)
     <Fact>
     Public Sub SenderConnectsAsItsUser()

@@ -150,7 +150,9 @@ Public Class BaseStream
     End Function
 
     Public Sub ClearBuffer()
+        m_Mutex.WaitOne()
         m_nBufLen = 0
+        m_Mutex.ReleaseMutex()
     End Sub
 
 End Class

@@ -84,8 +84,9 @@ Public Class PanelVedio
         Dim strProcess As String
         Dim strCommand As String
 
-        ' Sender and receiver share one process field, so each panel runs one helper at a time.
-        StopVedioReceiver()
+        ' Sender and receiver share one process field, so each panel runs one helper at a time;
+        ' stopping it as a sender also frees the webcam a sender held.
+        StopVedioSender()
 
         Dim strBmpPath As String = Application.StartupPath & "\webcam.bmp"
 
@@ -100,14 +101,16 @@ Public Class PanelVedio
         _Process = System.Diagnostics.Process.Start(strProcess, strCommand)
     End Sub
     Public Sub StopVedioReceiver()
-        If Not _Process Is Nothing AndAlso Not _Process.HasExited Then
-            _Process.Kill()
+        If Not _Process Is Nothing Then
+            If Not _Process.HasExited Then _Process.Kill()
+            _Process.Dispose()
             _Process = Nothing
         End If
     End Sub
     Public Sub StopVedioSender()
-        If Not _Process Is Nothing AndAlso Not _Process.HasExited Then
-            _Process.Kill()
+        If Not _Process Is Nothing Then
+            If Not _Process.HasExited Then _Process.Kill()
+            _Process.Dispose()
             _Process = Nothing
         End If
         ReleaseVedioDevice(_nDevice)

@@ -87,9 +87,8 @@ Public Class Program
     End Sub
 
     Public Shared Sub Application_UnhandledException(ByVal sender As Object, ByVal e As UnhandledExceptionEventArgs)
-        ' Concatenation uses the exception's ToString, so the message is logged along with the
-        ' stack.
-        Log.TraceLog("Application_UnhandledException:" & vbCrLf & e.ExceptionObject)
+        ' The exception's ToString logs the message along with the stack.
+        Log.TraceLog("Application_UnhandledException:" & vbCrLf & e.ExceptionObject.ToString())
     End Sub
 
 End Class

@@ -13,15 +13,15 @@ Public Class StandAloneData
     Public Shared SAVEFILE As String = "\STANDALONE.XML"
     Public Shared TEACHERID As String = "TM201601010001"
 
-    Public Shared Function LoadData()
-        Dim strFilePath = Util.AppPath() + SAVEFILE
+    Public Shared Function LoadData(Optional ByVal strFilePath As String = Nothing)
+        If strFilePath Is Nothing Then strFilePath = Util.AppPath() + SAVEFILE
         Dim data As StandAloneData
         If (File.Exists(strFilePath)) Then
             Dim objXS As New XmlSerializer(GetType(StandAloneData))
-            Dim objSR As New StreamReader(strFilePath, New UTF8Encoding(False))
-            Dim objXR As XmlReader = XmlReader.Create(objSR, New XmlReaderSettings With {.DtdProcessing = DtdProcessing.Prohibit, .XmlResolver = Nothing})
-            data = DirectCast(objXS.Deserialize(objXR), StandAloneData)
-            objSR.Close()
+            Using objSR As New StreamReader(strFilePath, New UTF8Encoding(False))
+                Dim objXR As XmlReader = XmlReader.Create(objSR, New XmlReaderSettings With {.DtdProcessing = DtdProcessing.Prohibit, .XmlResolver = Nothing})
+                data = DirectCast(objXS.Deserialize(objXR), StandAloneData)
+            End Using
         Else
             data = New StandAloneData
         End If
@@ -30,8 +30,10 @@ Public Class StandAloneData
     End Function
 
     Public Shared Function LoadDataFile(strPath As String)
+        ' 先に読む: データでないファイルはここで例外になり、保存ファイルはそのまま残る
+        Dim data = LoadData(strPath)
         File.Copy(strPath, Util.AppPath() + SAVEFILE, True)
-        Return LoadData()
+        Return data
     End Function
 
     Public Sub SaveData()

@@ -228,10 +228,13 @@ Public Class dlgGobanSet
 
     Private Sub btnBackImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackImage.Click
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            ' The file is copied into the style directory, replacing any file of the same name.
-            ' Only the file name is kept, so later lookups depend on that directory.
+            ' The file is copied into the style directory, replacing any file of the same name; a
+            ' file picked from that directory is already in place. Only the file name is kept, so
+            ' later lookups depend on that directory.
             Dim destPath As String = Util.GetStyleDir() + "\" + OpenFileDialog1.SafeFileName
-            System.IO.File.Copy(OpenFileDialog1.FileName, destPath, True)
+            If Not String.Equals(IO.Path.GetFullPath(OpenFileDialog1.FileName), IO.Path.GetFullPath(destPath), StringComparison.OrdinalIgnoreCase) Then
+                System.IO.File.Copy(OpenFileDialog1.FileName, destPath, True)
+            End If
             lblBackImage.Text = OpenFileDialog1.SafeFileName
             Preview()
         End If
@@ -361,6 +364,7 @@ Public Class dlgGobanSet
         dlg.ImageName = lblStoneImageB.Text
         dlg.ShowDialog()
         Dim imageName As String = dlg.ImageName
+        dlg.Dispose()
         Dim bmp As System.Drawing.Bitmap = Util.GetStoneImage(imageName)
         lblStoneImageB.Text = imageName
 
@@ -377,6 +381,7 @@ Public Class dlgGobanSet
         dlg.ImageName = lblStoneImageW.Text
         dlg.ShowDialog()
         Dim imageName As String = dlg.ImageName
+        dlg.Dispose()
         Dim bmp As System.Drawing.Bitmap = Util.GetStoneImage(imageName)
         lblStoneImageW.Text = imageName
 

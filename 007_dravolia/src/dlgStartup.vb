@@ -29,7 +29,7 @@ Public Class dlgStartup
             txtIP.SelectAll()
             txtIP.Focus()
             Exit Sub
-        ElseIf Not (System.Text.RegularExpressions.Regex.IsMatch(txtStuID.Text, "SM[0-9]{12,12}")) Then
+        ElseIf Not (System.Text.RegularExpressions.Regex.IsMatch(txtStuID.Text, "^SM[0-9]{12,12}$")) Then
             '入力チェック処理。学籍番号形式か？
             lblMsg.Text = My.Resources.Resource.dlgStartup_lblMsg_Id
             txtStuID.SelectAll()

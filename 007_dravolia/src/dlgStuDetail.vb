@@ -158,6 +158,7 @@ Public Class dlgStuDetail
                 ' user rows can be added.
                 dlg.KifuFile = m_lstKifu(e.RowIndex).SourceFile
                 dlg.ShowDialog()
+                dlg.Dispose()
             Case "colLecture"
 
                 'hien thi kifu

@@ -56,5 +56,6 @@ Public Class dlgStudentSet
             ' This only ever sets the flag, never clears it.
             Me._GobanDesigned = True
         End If
+        dlg.Dispose()
     End Sub
 End Class

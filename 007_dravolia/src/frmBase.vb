@@ -42,6 +42,7 @@ Public Class frmBase
     strfmt.LineAlignment = StringAlignment.Center
     e.Graphics.FillRectangle(brush_Back, e.Bounds)
     e.Graphics.DrawString(txt, e.Font, brush_Fore, e.Bounds, strfmt)
+    strfmt.Dispose()
   End Sub
   '---------------------------------------------------------------------------
   ' 機能：共通コードのデータグリッドビューのセルがクリックされた

@@ -18,6 +18,8 @@ Public Class frmMainStu
     Private m_iConfNumber As Integer
     Private m_LectureSeq As Integer
     Private m_LectureId As String = String.Empty
+    Private m_LectureQASeq As Integer
+    Private m_LectureQAId As String = String.Empty
 
     Private m_frmKento As frmInteractive
     Public Property FrmKento() As frmInteractive
@@ -155,7 +157,9 @@ Public Class frmMainStu
         Log.TraceLog("↓ frmMainStu_FormClosing")
         Dim confirmBox As New dlgConfirm
         confirmBox.Msg = My.Resources.Resource.frmMainStu_dlgConfirm_Leave
-        If confirmBox.ShowDialog <> Windows.Forms.DialogResult.OK Then
+        Dim result As DialogResult = confirmBox.ShowDialog
+        confirmBox.Dispose()
+        If result <> Windows.Forms.DialogResult.OK Then
             e.Cancel = True
             Log.TraceLog("↑ frmMainStu_FormClosing")
             Exit Sub
@@ -591,7 +595,7 @@ Public Class frmMainStu
         End If
         gbnLecture.ResetLabel(arrLabel)
 
-        Dim steps As Integer = gbnLecture.KifuObj.ShowCnt, refSeq As Integer = m_LectureSeq, refId As String = id
+        Dim steps As Integer = gbnLecture.KifuObj.ShowCnt, refSeq As Integer = m_LectureSeq, refId As String = m_LectureId
         gbnLecture.InLecture = True
 
         m_LectureId = id
@@ -673,8 +677,11 @@ Public Class frmMainStu
         End If
         m_frmKento.gbnReceive.ResetLabel(arrLabel)
 
-        Dim steps As Integer = m_frmKento.gbnReceive.KifuObj.ShowCnt, refSeq As Integer, refId As String = id
+        Dim steps As Integer = m_frmKento.gbnReceive.KifuObj.ShowCnt, refSeq As Integer = m_LectureQASeq, refId As String = m_LectureQAId
         m_frmKento.gbnReceive.InLecture = True
+
+        m_LectureQAId = id
+        m_LectureQASeq = seq
         m_frmKento.gbnReceive.StoneNoFrom = idx
 
         m_frmKento.gbnReceive.LoadKifu(FileName, False)
@@ -695,6 +702,11 @@ Public Class frmMainStu
 
         DataSendAck(dt)
 
+        If m_frmKento Is Nothing Then
+            Log.TraceLog("↑ OnReceiveGtpLectureQASync")
+            Exit Sub
+        End If
+
         If Not m_frmKento.gbnReceive.InLecture Then
             If m_frmKento.WindowState = FormWindowState.Minimized Then
                 tmLectureQA.Enabled = True
@@ -711,7 +723,7 @@ Public Class frmMainStu
 
         DataSendAck(dt)
 
-        m_frmKento.BeginLecture(m_frmKento.GetNowKifu, m_frmKento.GetNowLabel)
+        If m_frmKento IsNot Nothing Then m_frmKento.BeginLecture(m_frmKento.GetNowKifu, m_frmKento.GetNowLabel)
 
         Log.TraceLog("↑ OnReceiveGtpLectureQAReq")
     End Sub
@@ -721,7 +733,7 @@ Public Class frmMainStu
 
         DataSendAck(dt)
 
-        If m_frmKento.gbnReceive.InLecture Then
+        If m_frmKento IsNot Nothing AndAlso m_frmKento.gbnReceive.InLecture Then
             m_frmKento.gbnReceive.InLecture = False
             m_frmKento.gbnReceive.Refresh()
         End If
@@ -873,6 +885,7 @@ Public Class frmMainStu
             Me.gbnLecture.Refresh()
             RefreshSubWinGoban()
         End If
+        setBox.Dispose()
 
         Log.TraceLog("↑ btnSet_Click")
     End Sub

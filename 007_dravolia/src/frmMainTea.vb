@@ -441,8 +441,8 @@ Public Class frmMainTea
                     Next
 
                     If bFound = False Then
-                        Log.TraceLog("← " & System.Reflection.MethodBase.GetCurrentMethod.Name)
-                        Return
+                        stream.IdleCycle += 1
+                        Continue For
                     End If
 
                     '学生情報登録処理
@@ -473,8 +473,12 @@ Public Class frmMainTea
         While i < s_lstStream.Count
             Dim stream As BaseStream = s_lstStream.ElementAt(i)
 
-            If stream.IdleCycle > Constant.MAX_IDLE_CYCLE AndAlso stream.Student IsNot Nothing Then
-                DoStudentLeave(stream.Student.Id)
+            If stream.IdleCycle > Constant.MAX_IDLE_CYCLE Then
+                If stream.Student IsNot Nothing Then
+                    DoStudentLeave(stream.Student.Id)
+                ElseIf stream.ConnectSocket.IsConnected Then
+                    stream.ConnectSocket.Close()    '学生にならないつなぎ(定員オーバー、部外者)
+                End If
                 s_lstStream.Remove(stream)
                 i -= 1
             End If
