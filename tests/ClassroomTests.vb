@@ -161,11 +161,17 @@ Public Class ClassroomTests
             Assert.True(WaitFor(Function() tmSocket.Enabled, 5))    ' tmVideo が受信を始めてから止める
             tmSocket.Stop()
             Dim stu As frmMainStu = room.Login(0)
-            Assert.True(WaitFor(Function() streams.Count = 1, 12))
+            Dim stuSocket As Timer = CType(Member(stu, "tmSocket"), Timer)
+            stuSocket.Stop()    ' 講師が黙っている間に、生徒が MAX_IDLE_CYCLE で切ってつなぎ直さないように
+            Assert.True(WaitFor(Function() streams.Count = 1, 21))
             Dim stranger As frmMainStu = room.Login(1)
-            Assert.True(WaitFor(Function() streams.Count = 2, 12))
+            Dim strangerSocket As Timer = CType(Member(stranger, "tmSocket"), Timer)
+            strangerSocket.Stop()
+            Assert.True(WaitFor(Function() streams.Count = 2, 21))
             Assert.True(WaitFor(Function() streams.All(Function(b) CInt(Member(b, "m_nBufLen")) > 0), 10))  ' 両方の電文が届くまで
             tmSocket.Start()
+            stuSocket.Start()
+            strangerSocket.Start()
             Assert.True(WaitFor(Function() Admitted(room, stu), 5))
             Assert.False(Admitted(room, stranger))
         End Using

@@ -419,6 +419,7 @@ Public Class frmMainTea
             If d IsNot Nothing Then
                 If stream.Student Is Nothing Then
                     If LeagalCheck(d) = False Then
+                        stream.ConnectSocket.Close()    '定員オーバー
                         stream.IdleCycle += 1
                         Continue For
                     End If
@@ -441,6 +442,7 @@ Public Class frmMainTea
                     Next
 
                     If bFound = False Then
+                        stream.ConnectSocket.Close()    '部外者
                         stream.IdleCycle += 1
                         Continue For
                     End If
@@ -473,12 +475,8 @@ Public Class frmMainTea
         While i < s_lstStream.Count
             Dim stream As BaseStream = s_lstStream.ElementAt(i)
 
-            If stream.IdleCycle > Constant.MAX_IDLE_CYCLE Then
-                If stream.Student IsNot Nothing Then
-                    DoStudentLeave(stream.Student.Id)
-                ElseIf stream.ConnectSocket.IsConnected Then
-                    stream.ConnectSocket.Close()    '学生にならないつなぎ(定員オーバー、部外者)
-                End If
+            If stream.IdleCycle > Constant.MAX_IDLE_CYCLE AndAlso (stream.Student IsNot Nothing OrElse Not stream.ConnectSocket.IsConnected) Then
+                If stream.Student IsNot Nothing Then DoStudentLeave(stream.Student.Id)
                 s_lstStream.Remove(stream)
                 i -= 1
             End If
