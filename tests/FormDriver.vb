@@ -73,10 +73,12 @@ Public Class FormDriver
 
     ''' <summary>
     ''' 次に開く owner のファイル選択画面 dialog でファイルを選ぶ(Mono の画面: ファイル名欄は一番上の素の ComboBox)。
-    ''' 画面は画像の無い空のフォルダで開かせる: Mono の画面は一覧の画像の縮小版を作っている間に開くと止まる(デッドロック)
+    ''' 画面は画像の無い空のフォルダで開かせる: Mono の画面は一覧の画像の縮小版を作っている間に開くと止まる(デッドロック)。
+    ''' 前に選んだファイル名も消す: Mono の画面はその名のフォルダで開く
     ''' </summary>
     Public Shared Sub PickFile(ByVal owner As Form, ByVal dialog As String, ByVal fileName As String)
         Dim dlg As FileDialog = CType(owner.GetType().GetProperty(dialog, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(owner), FileDialog)
+        dlg.FileName = ""
         dlg.InitialDirectory = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "dravolia-tests-empty")).FullName
         Answer(Of Form)(Sub(d)
                             Dim all As New List(Of Control)
