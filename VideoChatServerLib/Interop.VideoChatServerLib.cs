@@ -18,21 +18,17 @@ namespace VideoChatServerLib {
         /// stays 0 until something assigns it.
         /// </summary>
         public int m_dwCookie;
-        /// <summary>
-        /// a and b arrive in the order _DVideoChatServerEvents declares them: conference number
-        /// first, then user ID.
-        /// </summary>
-        public void ClientConnected(int a, int b) {
+        public void ClientConnected(int iConfNumber, int iUserID) {
             // An event that arrives with no handler attached is dropped silently, so the native
             // caller never sees an error for it.
             if ((this.m_ClientConnectedDelegate != null)) {
-                this.m_ClientConnectedDelegate(a, b);
+                this.m_ClientConnectedDelegate(iConfNumber, iUserID);
                 return;
             }
         }
-        public void ClientDisconnected(int a, int b) {
+        public void ClientDisconnected(int iConfNumber, int iUserID) {
             if ((this.m_ClientDisconnectedDelegate != null)) {
-                this.m_ClientDisconnectedDelegate(a, b);
+                this.m_ClientDisconnectedDelegate(iConfNumber, iUserID);
                 return;
             }
         }
