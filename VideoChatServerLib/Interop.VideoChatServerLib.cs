@@ -46,8 +46,8 @@ namespace VideoChatServerLib {
     [ComImportAttribute()]
     [GuidAttribute("D2F506E8-DCA3-4CE7-80DD-2029084CB1B3")]
     [ComSourceInterfacesAttribute("VideoChatServerLib._DVideoChatServerEvents\0\0")]
-    [TypeLibTypeAttribute(((short)(6)))]
-    [ClassInterfaceAttribute(((short)(0)))]
+    [TypeLibTypeAttribute(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FLicensed)]
+    [ClassInterfaceAttribute(ClassInterfaceType.None)]
     public partial class VideoChatServerClass : _DVideoChatServer, VideoChatServer, _DVideoChatServerEvents_Event {
         
         [MethodImplAttribute(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
@@ -82,7 +82,7 @@ namespace VideoChatServerLib {
     [ComImportAttribute()]
     [GuidAttribute("D8A61225-B36C-4D81-911A-E2D7D2BEFBB1")]
     [InterfaceTypeAttribute(ComInterfaceType.InterfaceIsIDispatch)]
-    [TypeLibTypeAttribute(((short)(4096)))]
+    [TypeLibTypeAttribute(TypeLibTypeFlags.FDispatchable)]
     public interface _DVideoChatServer {
         
         [MethodImplAttribute(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
@@ -117,7 +117,7 @@ namespace VideoChatServerLib {
     [ComImportAttribute()]
     [GuidAttribute("DB6B8B4F-ABC0-42CD-9BAE-137AA3DE369D")]
     [InterfaceTypeAttribute(ComInterfaceType.InterfaceIsIDispatch)]
-    [TypeLibTypeAttribute(((short)(4096)))]
+    [TypeLibTypeAttribute(TypeLibTypeFlags.FDispatchable)]
     public interface _DVideoChatServerEvents {
         
         [MethodImplAttribute(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
