@@ -25,10 +25,8 @@ internal sealed partial class _DVideoChatServerEvents_EventProvider : _DVideoCha
   ///<summary>Finds the connection point of the event interface and prepares the list of sink helpers.</summary>
   private void Init()
   {
-    IConnectionPoint cpTemp = null;
     Guid _uuid = new Guid(new Byte[] {79, 139, 107, 219, 192, 171, 205, 66, 155, 174, 19, 122, 163, 222, 54, 157 });
-    m_ConnectionPointContainer.FindConnectionPoint(ref _uuid, out cpTemp);
-    m_ConnectionPoint = (IConnectionPoint)cpTemp;
+    m_ConnectionPointContainer.FindConnectionPoint(ref _uuid, out m_ConnectionPoint);
     m_aEventSinkHelpers = new System.Collections.ArrayList();
   }
 
