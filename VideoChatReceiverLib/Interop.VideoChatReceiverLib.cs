@@ -34,20 +34,20 @@ namespace VideoChatReceiverLib
         /// Called by the COM object through its event interface. The null check lets a sink created
         /// for the other event ignore this call.
         /// </summary>
-        public void OnNewUserConnection(int a, int b)
+        public void OnNewUserConnection(int iConferenceNumber, int iUserID)
         {
             if (m_OnNewUserConnectionDelegate != null)
-                m_OnNewUserConnectionDelegate(a, b);
+                m_OnNewUserConnectionDelegate(iConferenceNumber, iUserID);
         }
         
         /// <summary>
         /// The same pattern applies: only a sink subscribed to connection-lost events forwards this
         /// call.
         /// </summary>
-        public void OnUserConnectionLost(int a, int b)
+        public void OnUserConnectionLost(int iConferenceNumber, int iUserID)
         {
             if (m_OnUserConnectionLostDelegate != null)
-                m_OnUserConnectionLostDelegate(a, b);
+                m_OnUserConnectionLostDelegate(iConferenceNumber, iUserID);
         }
         #endregion
         
