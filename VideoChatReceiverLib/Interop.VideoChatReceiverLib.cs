@@ -299,7 +299,7 @@ namespace VideoChatReceiverLib
     ///</summary>
     [ComImport()]
     [TypeLibType(TypeLibTypeFlags.FDispatchable)]
-    [InterfaceType(2)]
+    [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     [Guid("903DBC8F-4C72-4FFF-932A-8542FBAE1C0B")]
     public interface _DVideoChatReceiver {
         
@@ -373,7 +373,7 @@ namespace VideoChatReceiverLib
     ///_DVideoChatReceiverEvents
     ///</summary>
     [ComImportAttribute()]
-    [InterfaceTypeAttribute(((short)(2)))]
+    [InterfaceTypeAttribute(ComInterfaceType.InterfaceIsIDispatch)]
     [TypeLibTypeAttribute(TypeLibTypeFlags.FDispatchable)]
     [GuidAttribute("7535AD5F-7FA3-40BC-BE5A-BB5D53B59E4E")]
     public interface _DVideoChatReceiverEvents {
