@@ -85,15 +85,11 @@ namespace VideoChatReceiverLib
         #region Attach and Release
         void Init( )
         {
-            System.Runtime.InteropServices.ComTypes.IConnectionPoint
-                oConnectionPoint = null;
             // FindConnectionPoint takes the identifier by ref, so it needs a local variable rather
             // than a readonly value.
             Guid aGUID=new Guid(new byte[] {  95, 173, 53, 117, 163, 127, 188, 64, 190, 90, 187, 93, 83, 181, 158, 78 });
             m_ConnectionPointContainer.FindConnectionPoint(
-                                ref aGUID, out oConnectionPoint );
-            m_ConnectionPoint =
-                (System.Runtime.InteropServices.ComTypes.IConnectionPoint)oConnectionPoint;
+                                ref aGUID, out m_ConnectionPoint );
             // The sink list and the connection point are created together and set back to null
             // together. A null list therefore means there are no live subscriptions.
             m_aEventSinkHelpers = new ArrayList( );
