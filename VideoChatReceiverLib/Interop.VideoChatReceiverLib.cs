@@ -53,8 +53,8 @@ namespace VideoChatReceiverLib
         
         #region Constructor
         /// <summary>
-        /// In the code shown, only the event provider creates sinks, and it fills in the cookie and
-        /// one delegate right after Advise.
+        /// Only the event provider creates sinks, and it fills in the cookie and one delegate right
+        /// after Advise.
         /// </summary>
         internal _DVideoChatReceiverEvents_SinkHelper()
         {
