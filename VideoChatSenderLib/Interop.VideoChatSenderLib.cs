@@ -242,7 +242,6 @@ namespace VideoChatSenderLib {
         /// m_aEventSinkHelpers together, which the null checks in add and remove rely on.
         /// </summary>
         private void Init() {
-            IConnectionPoint pCP = null;
             // Identifies the outgoing interface whose connection point every sink is advised on.
             Guid g = new Guid(new Byte[] {
                         0x56,
@@ -261,8 +260,7 @@ namespace VideoChatSenderLib {
                         0x79,
                         0xf5,
                         0x62});
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref g, out pCP);
-            this.m_ConnectionPoint = ((IConnectionPoint)(pCP));
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref g, out this.m_ConnectionPoint);
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         
