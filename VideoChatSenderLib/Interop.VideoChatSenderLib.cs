@@ -283,7 +283,7 @@ namespace VideoChatSenderLib {
                     int cookie;
                     // The delegate is set only after Advise returns; a SendStream call arriving in
                     // between finds it null and is dropped.
-                    this.m_ConnectionPoint.Advise(((object)(sinkHelper)), out cookie);
+                    this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
                     sinkHelper.m_dwCookie = cookie;
                     sinkHelper.m_SendStreamDelegate = value;
                     this.m_aEventSinkHelpers.Add(sinkHelper);
