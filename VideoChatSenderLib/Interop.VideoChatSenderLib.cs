@@ -269,12 +269,9 @@ namespace VideoChatSenderLib {
             // twice is advised twice and needs two removes.
             add {
                 _DvideochatEvents_SinkHelper sinkHelper;
-                bool lockTaken = false;
-                try {
-                    // Both accessors lock this provider so Init, Advise/Unadvise and list changes
-                    // never interleave; lockTaken makes the finally exit only a lock that was
-                    // really entered.
-                    System.Threading.Monitor.Enter(this, ref lockTaken);
+                // Both accessors lock this provider so Init, Advise/Unadvise and list changes
+                // never interleave.
+                lock (this) {
                     if ((this.m_ConnectionPoint == null)) {
                         this.Init();
                     }
@@ -288,52 +285,34 @@ namespace VideoChatSenderLib {
                     sinkHelper.m_SendStreamDelegate = value;
                     this.m_aEventSinkHelpers.Add(sinkHelper);
                 }
-                finally {
-                    if (lockTaken) {
-                        System.Threading.Monitor.Exit(this);
-                    }
-                }
             }
             remove {
-                bool lockTaken = false;
-                try {
-                    System.Threading.Monitor.Enter(this, ref lockTaken);
+                lock (this) {
                     // The list is null before the first add and after the last remove; removing in
                     // that state, or removing a delegate that was never added, does nothing.
                     if ((this.m_aEventSinkHelpers != null)) {
                         int count = this.m_aEventSinkHelpers.Count;
-                        int index = 0;
-                        if ((0 < count)) {
-                            do {
-                                _DvideochatEvents_SinkHelper sinkHelper = ((_DvideochatEvents_SinkHelper)(this.m_aEventSinkHelpers[index]));
-                                // Only the first sink whose delegate equals value is removed, then
-                                // the loop breaks, so RemoveAt never shifts an element the loop
-                                // still needs to visit.
-                                if (((sinkHelper.m_SendStreamDelegate != null) 
-                                            && sinkHelper.m_SendStreamDelegate.Equals(value))) {
-                                    this.m_aEventSinkHelpers.RemoveAt(index);
-                                    this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
-                                    // count was read before RemoveAt, so 1 here means the list is
-                                    // now empty. The connection point and list are then dropped
-                                    // together, and the next add runs Init again.
-                                    if ((count <= 1)) {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
-                                        this.m_ConnectionPoint = null;
-                                        this.m_aEventSinkHelpers = null;
-                                    }
-                                    
-                                    break;
+                        for (int index = 0; index < count; index++) {
+                            _DvideochatEvents_SinkHelper sinkHelper = ((_DvideochatEvents_SinkHelper)(this.m_aEventSinkHelpers[index]));
+                            // Only the first sink whose delegate equals value is removed, then
+                            // the loop breaks, so RemoveAt never shifts an element the loop
+                            // still needs to visit.
+                            if (((sinkHelper.m_SendStreamDelegate != null) 
+                                        && sinkHelper.m_SendStreamDelegate.Equals(value))) {
+                                this.m_aEventSinkHelpers.RemoveAt(index);
+                                this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                                // count was read before RemoveAt, so 1 here means the list is
+                                // now empty. The connection point and list are then dropped
+                                // together, and the next add runs Init again.
+                                if ((count <= 1)) {
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    this.m_ConnectionPoint = null;
+                                    this.m_aEventSinkHelpers = null;
                                 }
                                 
-                                index = (index + 1);
+                                break;
                             }
-                            while ((index < count));
                         }
-                    }
-                }
-                finally {
-                    if (lockTaken) {
-                        System.Threading.Monitor.Exit(this);
                     }
                 }
             }
