@@ -89,12 +89,12 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub ShowState(ByVal id As Integer, ByVal bOn As Boolean)
-        Dim nRet As Integer
+        Dim nIdx As Integer
         Dim strItm As String
         Dim nID As Integer
         ' An id not in the list changes nothing. Every entry that matches the id is updated.
-        For nRet = 0 To lbxUser.Items.Count - 1
-            strItm = CStr(lbxUser.Items(nRet))
+        For nIdx = 0 To lbxUser.Items.Count - 1
+            strItm = CStr(lbxUser.Items(nIdx))
             strItm = strItm.Replace("*", "")
             ' Each item is either a bare id or an id with a trailing "*" marking it online. The
             ' marker is stripped before parsing, and any other text makes Integer.Parse throw.
@@ -102,10 +102,10 @@ Partial Public Class frmMain
             If nID = id Then
                 If bOn = True Then
                     'Instead of numerical value with the string values.
-                    lbxUser.Items(nRet) = CStr(id) & "*"
+                    lbxUser.Items(nIdx) = CStr(id) & "*"
 
                 Else
-                    lbxUser.Items(nRet) = id
+                    lbxUser.Items(nIdx) = id
                 End If
             End If
         Next
