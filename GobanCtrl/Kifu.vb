@@ -547,13 +547,13 @@ Partial Public Class Kifu : Implements ICloneable
   ''' Ko is tested before suicide; both use the colour from GetNextColor.
   ''' </summary>
   Public Function IsMovable(ByVal cord As Point) As Boolean
-    Dim kifuCopy As Stone = New Stone(cord.X, cord.Y, StoneMoveType.MOVE, GetNextColor(), StoneState.ONBOARD, 0, "", "")
+    Dim nowStone As Stone = New Stone(cord.X, cord.Y, StoneMoveType.MOVE, GetNextColor(), StoneState.ONBOARD, 0, "", "")
     If IsKou(cord) Then   '着手禁止点ならば
       Return False
     End If
     '自殺手チェック
-    kifuCopy = New Stone(cord.X, cord.Y, StoneMoveType.MOVE, GetNextColor(), StoneState.ONBOARD, 0, "", "")
-    If IsSuicide(kifuCopy) Then   '自殺手ならば
+    nowStone = New Stone(cord.X, cord.Y, StoneMoveType.MOVE, GetNextColor(), StoneState.ONBOARD, 0, "", "")
+    If IsSuicide(nowStone) Then   '自殺手ならば
       Return False
     End If
     Return True
