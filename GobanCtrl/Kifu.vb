@@ -579,13 +579,13 @@ Partial Public Class Kifu : Implements ICloneable
 
   Public Function IsOnboard(ByVal pt As Point) As Boolean
     Dim bFound As Boolean = False
-    Dim nowElements As Stone
+    Dim stone As Stone
 
     ' Captured entries are skipped by state, so a point captured and played again is still found
     ' through the later entry.
     For i As Integer = 0 To m_nShowCnt - 1
-      nowElements = m_lstTESU(i)
-      If nowElements.Cord.Equals(pt) AndAlso nowElements.IsOnboard Then
+      stone = m_lstTESU(i)
+      If stone.Cord.Equals(pt) AndAlso stone.IsOnboard Then
         bFound = True
         Exit For
       End If
@@ -595,14 +595,14 @@ Partial Public Class Kifu : Implements ICloneable
   End Function
 
   Public Function GetStone(ByVal pt As Point) As Stone
-    Dim nowElements As Stone
+    Dim stone As Stone
 
     ' Searches backwards so the latest stone at the point wins; captured stones are returned too.
     ' Nothing when no shown move is there.
     For i As Integer = m_nShowCnt - 1 To 0 Step -1
-      nowElements = m_lstTESU(i)
-      If nowElements.Cord.Equals(pt) Then
-        Return nowElements
+      stone = m_lstTESU(i)
+      If stone.Cord.Equals(pt) Then
+        Return stone
       End If
     Next
     Return Nothing
