@@ -319,7 +319,7 @@ Partial Public Class Kifu : Implements ICloneable
   ''' so they fill the first m_nHA entries of the move list.
   ''' </summary>
   Public Sub Init()
-    Dim elements As Library.Data.Tree.TreeElement
+    Dim elementParent As Library.Data.Tree.TreeElement
     Dim stone As Stone
     Dim elementKifu As Library.Data.Tree.TreeElement
 
@@ -331,14 +331,14 @@ Partial Public Class Kifu : Implements ICloneable
       Dim aryStarPoints(,) As Point
       aryStarPoints = GetStarArray()
 
-      elements = m_Root  '置石処理の親要素
+      elementParent = m_Root  '置石処理の親要素
       For i As Integer = 0 To m_nHA - 1
         ' The star table row is the handicap count and the column is the stone index; with HA 4,
         ' entries (4,0) to (4,3) are used. m_nHA must lie within the table's bounds.
         stone = New Stone(aryStarPoints(m_nHA, i).X, aryStarPoints(m_nHA, i).Y, StoneMoveType.PLACE, StoneColor.BLACK, StoneState.ONBOARD, 0, "", "")
         elementKifu = New Library.Data.Tree.TreeElement(stone)
-        elements.Add(elementKifu)
-        elements = elementKifu
+        elementParent.Add(elementKifu)
+        elementParent = elementKifu
       Next
     End If
 
