@@ -406,8 +406,8 @@ Partial Public Class Kifu : Implements ICloneable
     aryBoard = New Stone(19, 19) {}
     ' Captures and the ko point restart from zero because the whole game is replayed; a shown
     ' count of 10 replays entries 0 to 9.
-    m_nAgehama(0) = 0
-    m_nAgehama(1) = 0
+    m_nAgehama(StoneColor.BLACK) = 0
+    m_nAgehama(StoneColor.WHITE) = 0
     m_ptKouPos = New Point(0, 0)
 
     For nCnt As Integer = 0 To m_nShowCnt - 1
