@@ -78,15 +78,15 @@ Public Class Design
     _UserColor(c) = value
 
     Select Case c
-      Case GobanColor.Goban : BrushGoban.Color = _UserColor(0)
-      Case GobanColor.Active : PenActive.Color = _UserColor(1) : BrushActive.Color = _UserColor(1)
-      Case GobanColor.Inactive : PenInactive.Color = _UserColor(2) : BrushInactive.Color = _UserColor(2)
-      Case GobanColor.LabelCurMove : PenLabelCurMove.Color = _UserColor(3) : BrushLabelCurMove.Color = _UserColor(3)
-      Case GobanColor.LabelNextMove : BrushLabelNextMove.Color = _UserColor(4)
-      Case GobanColor.LabelLecture : BrushLabelLecture.Color = _UserColor(5)
-      Case GobanColor.LabelNumber : BrushLabelNumber.Color = _UserColor(6)
-      Case GobanColor.LabelNumberB : BrushLabelNumberB.Color = _UserColor(7)
-      Case GobanColor.LabelNumberW : BrushLabelNumberW.Color = _UserColor(8)
+      Case GobanColor.Goban : BrushGoban.Color = _UserColor(GobanColor.Goban)
+      Case GobanColor.Active : PenActive.Color = _UserColor(GobanColor.Active) : BrushActive.Color = _UserColor(GobanColor.Active)
+      Case GobanColor.Inactive : PenInactive.Color = _UserColor(GobanColor.Inactive) : BrushInactive.Color = _UserColor(GobanColor.Inactive)
+      Case GobanColor.LabelCurMove : PenLabelCurMove.Color = _UserColor(GobanColor.LabelCurMove) : BrushLabelCurMove.Color = _UserColor(GobanColor.LabelCurMove)
+      Case GobanColor.LabelNextMove : BrushLabelNextMove.Color = _UserColor(GobanColor.LabelNextMove)
+      Case GobanColor.LabelLecture : BrushLabelLecture.Color = _UserColor(GobanColor.LabelLecture)
+      Case GobanColor.LabelNumber : BrushLabelNumber.Color = _UserColor(GobanColor.LabelNumber)
+      Case GobanColor.LabelNumberB : BrushLabelNumberB.Color = _UserColor(GobanColor.LabelNumberB)
+      Case GobanColor.LabelNumberW : BrushLabelNumberW.Color = _UserColor(GobanColor.LabelNumberW)
     End Select
 
     ' Setting a live value always resets its preview. Call the Try setter afterwards to show a
@@ -182,20 +182,20 @@ Public Class Design
     _UserColorTry(c) = value
 
     Select Case c
-      Case GobanColor.Goban : BrushGobanTry.Color = _UserColorTry(0)
+      Case GobanColor.Goban : BrushGobanTry.Color = _UserColorTry(GobanColor.Goban)
       Case GobanColor.Active, GobanColor.Inactive
-        PenInactiveTry.Color = _UserColorTry(2) : BrushInactiveTry.Color = _UserColorTry(2)
+        PenInactiveTry.Color = _UserColorTry(GobanColor.Inactive) : BrushInactiveTry.Color = _UserColorTry(GobanColor.Inactive)
         If _InactiveView Then
-          PenActiveTry.Color = _UserColorTry(2) : BrushActiveTry.Color = _UserColorTry(2)
+          PenActiveTry.Color = _UserColorTry(GobanColor.Inactive) : BrushActiveTry.Color = _UserColorTry(GobanColor.Inactive)
         Else
-          PenActiveTry.Color = _UserColorTry(1) : BrushActiveTry.Color = _UserColorTry(1)
+          PenActiveTry.Color = _UserColorTry(GobanColor.Active) : BrushActiveTry.Color = _UserColorTry(GobanColor.Active)
         End If
-      Case GobanColor.LabelCurMove : PenLabelCurMoveTry.Color = _UserColorTry(3) : BrushLabelCurMoveTry.Color = _UserColorTry(3)
-      Case GobanColor.LabelNextMove : BrushLabelNextMoveTry.Color = _UserColorTry(4)
-      Case GobanColor.LabelLecture : BrushLabelLectureTry.Color = _UserColorTry(5)
-      Case GobanColor.LabelNumber : BrushLabelNumberTry.Color = _UserColorTry(6)
-      Case GobanColor.LabelNumberB : BrushLabelNumberBTry.Color = _UserColorTry(7)
-      Case GobanColor.LabelNumberW : BrushLabelNumberWTry.Color = _UserColorTry(8)
+      Case GobanColor.LabelCurMove : PenLabelCurMoveTry.Color = _UserColorTry(GobanColor.LabelCurMove) : BrushLabelCurMoveTry.Color = _UserColorTry(GobanColor.LabelCurMove)
+      Case GobanColor.LabelNextMove : BrushLabelNextMoveTry.Color = _UserColorTry(GobanColor.LabelNextMove)
+      Case GobanColor.LabelLecture : BrushLabelLectureTry.Color = _UserColorTry(GobanColor.LabelLecture)
+      Case GobanColor.LabelNumber : BrushLabelNumberTry.Color = _UserColorTry(GobanColor.LabelNumber)
+      Case GobanColor.LabelNumberB : BrushLabelNumberBTry.Color = _UserColorTry(GobanColor.LabelNumberB)
+      Case GobanColor.LabelNumberW : BrushLabelNumberWTry.Color = _UserColorTry(GobanColor.LabelNumberW)
     End Select
 
   End Sub
