@@ -426,9 +426,9 @@ Public Class KifuFile
             End If
             ' Substring(3, len-4) drops "ab[" and the last "]": "ab[aa][bb]" gives "aa][bb", then
             ' "aa|bb", then two stones.
-            Dim value0 As String = strCord.Substring(3, strCord.Length - 4)
-            value0 = value0.Replace("][", "|")
-            Dim arrX As String() = value0.Split("|"c)
+            Dim strCords As String = strCord.Substring(3, strCord.Length - 4)
+            strCords = strCords.Replace("][", "|")
+            Dim arrX As String() = strCords.Split("|"c)
             For Each strX In arrX
                 st = New Stone
                 st.MoveType = StoneMoveType.PLACE
