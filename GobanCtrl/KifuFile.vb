@@ -528,19 +528,19 @@ Public Class KifuFile
         If st Is Nothing Then
             Return False
         End If
-        Dim b As Boolean = False
+        Dim bValid As Boolean = False
         ' (0,0) counts as a pass. A point with only one coordinate 0 must pass IsValidPoint, and
         ' fails it. Negative TimeLeft is rejected in both cases.
         If st.Cord.X = 0 And st.Cord.Y = 0 Then
             ' count Pass move too
             If st.TimeLeft >= 0 Then
-                b = True
+                bValid = True
             End If
         Else
             If IsValidPoint(st.Cord) AndAlso st.TimeLeft >= 0 Then
-                b = True
+                bValid = True
             End If
         End If
-        Return b
+        Return bValid
     End Function
 End Class
