@@ -247,8 +247,8 @@ Public Class KifuFile
         Dim strChild As String = String.Empty
         Dim strTemp As New StringBuilder
         Dim st As Stone
-        For Each n As TreeElement In node.ChildElements
-            st = CType(n.Value, Stone)
+        For Each child As TreeElement In node.ChildElements
+            st = CType(child.Value, Stone)
             If (node.ChildCount > 1) Then
                 strTemp.Append(vbCrLf)
                 strTemp.AppendFormat("(")
@@ -290,7 +290,7 @@ Public Class KifuFile
                 Case Else
             End Select
             ' strChild is reused safely because Tree2Kifu always assigns strKifu before returning.
-            Tree2Kifu(n, strChild, nAddColor)
+            Tree2Kifu(child, strChild, nAddColor)
             strTemp.Append(strChild)
             If (node.ChildCount > 1) Then
                 strTemp.AppendFormat(")")
