@@ -201,10 +201,10 @@ Public Class KifuFile
         current_node = node
         ' Handle simplified multi stones
         ' cord : ab[aa][bb]aw[cc]
-        For Each cond As String In arrCord
+        For Each strCord As String In arrCord
             ' One node can give several stones ("ab[aa][bb]" gives 2). Each becomes its own
             ' chained node, and invalid stones are skipped without breaking the chain.
-            Dim arrStones As List(Of Stone) = Cord2Stone(cond)
+            Dim arrStones As List(Of Stone) = Cord2Stone(strCord)
             ' If cord2Stone returned nothing the loop never runs
             For Each st As Stone In arrStones
                 If (IsValidStone(st)) Then
