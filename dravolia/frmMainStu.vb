@@ -1145,15 +1145,13 @@ Public Class frmMainStu
         If m.WParam <> 1 Then Exit Sub
 
         If m.Msg = Constant.MCODE_CLIENT_CONNECT Then
-            Dim WParam As IntPtr = DirectCast(m.LParam, IntPtr)
-            Dim confNumber As Integer = WParam.ToInt32
+            Dim confNumber As Integer = m.LParam.ToInt32
             Log.TraceLog("↓ AxVideoChatReceiver1_ClientConnected")
 
             Log.DebugLog("AxVideoChatReceiver1_ClientConnected: {0}", confNumber)
             Log.TraceLog("↑ AxVideoChatReceiver1_ClientConnected")
         ElseIf m.Msg = Constant.MCODE_CLIENT_DISCONNECT Then
-            Dim WParam As IntPtr = DirectCast(m.LParam, IntPtr)
-            Dim confNumber As Integer = WParam.ToInt32
+            Dim confNumber As Integer = m.LParam.ToInt32
             Log.TraceLog("↓ AxVideoChatReceiver1_ClientDisconnected")
 
             Log.DebugLog("AxVideoChatReceiver1_ClientDisconnected: {0}", confNumber)
