@@ -1145,18 +1145,18 @@ Public Class frmMainStu
         If m.WParam <> 1 Then Exit Sub
 
         If m.Msg = Constant.MCODE_CLIENT_CONNECT Then
-            Dim confNumber As Integer = m.LParam.ToInt32
+            Dim iUserId As Integer = m.LParam.ToInt32
             Log.TraceLog("↓ AxVideoChatReceiver1_ClientConnected")
 
-            Log.DebugLog("AxVideoChatReceiver1_ClientConnected: {0}", confNumber)
+            Log.DebugLog("AxVideoChatReceiver1_ClientConnected: {0}", iUserId)
             Log.TraceLog("↑ AxVideoChatReceiver1_ClientConnected")
         ElseIf m.Msg = Constant.MCODE_CLIENT_DISCONNECT Then
-            Dim confNumber As Integer = m.LParam.ToInt32
+            Dim iUserId As Integer = m.LParam.ToInt32
             Log.TraceLog("↓ AxVideoChatReceiver1_ClientDisconnected")
 
-            Log.DebugLog("AxVideoChatReceiver1_ClientDisconnected: {0}", confNumber)
+            Log.DebugLog("AxVideoChatReceiver1_ClientDisconnected: {0}", iUserId)
 
-            If confNumber.Equals(m_Teacher.ConfUser.id) Then
+            If iUserId.Equals(m_Teacher.ConfUser.id) Then
                 Log.TraceLog("↑ AxVideoChatReceiver1_ClientConnected")
                 Exit Sub
             End If
