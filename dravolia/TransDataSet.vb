@@ -89,7 +89,7 @@ Public Class TransDataGtp
         ' Layout: command(2), symbol length(2), symbol, sequence(6), first stone(3), label
         ' length(4), label, then the kifu as the rest. The label length counts characters and is
         ' limited to 9999.
-        Dim str As String = CType(CType(IIf(bQA, GobanCtrl.Cmd.LectureQA, GobanCtrl.Cmd.Lecture), Integer), Integer).ToString("D2") _
+        Dim str As String = CType(IIf(bQA, GobanCtrl.Cmd.LectureQA, GobanCtrl.Cmd.Lecture), Integer).ToString("D2") _
             & strSymble.Length.ToString("D2") & strSymble & nSeq.ToString("D6") _
             & nStoneFrom.ToString("D3") & strLabel.Length.ToString("D4") & strLabel _
             & strKifu
@@ -98,19 +98,19 @@ Public Class TransDataGtp
     End Sub
 
     Sub SetLectureEnd(Optional ByVal bQA As Boolean = False)
-        Dim str As String = CType(CType(IIf(bQA, GobanCtrl.Cmd.LectureQAEnd, GobanCtrl.Cmd.LectureEnd), Integer), Integer).ToString("D2")
+        Dim str As String = CType(IIf(bQA, GobanCtrl.Cmd.LectureQAEnd, GobanCtrl.Cmd.LectureEnd), Integer).ToString("D2")
         m_btyMessage = System.Text.Encoding.UTF8.GetBytes(str)
         SetFieldLength(GetFieldLength + m_btyMessage.Length)
     End Sub
 
     Sub SetLectureSync(Optional ByVal bQA As Boolean = False)
-        Dim str As String = CType(CType(IIf(bQA, GobanCtrl.Cmd.LectureQASync, GobanCtrl.Cmd.LectureSync), Integer), Integer).ToString("D2")
+        Dim str As String = CType(IIf(bQA, GobanCtrl.Cmd.LectureQASync, GobanCtrl.Cmd.LectureSync), Integer).ToString("D2")
         m_btyMessage = System.Text.Encoding.UTF8.GetBytes(str)
         SetFieldLength(GetFieldLength + m_btyMessage.Length)
     End Sub
 
     Sub SetLectureReq(Optional ByVal bQA As Boolean = False)
-        Dim str As String = CType(CType(IIf(bQA, GobanCtrl.Cmd.LectureQAReq, GobanCtrl.Cmd.LectureReq), Integer), Integer).ToString("D2")
+        Dim str As String = CType(IIf(bQA, GobanCtrl.Cmd.LectureQAReq, GobanCtrl.Cmd.LectureReq), Integer).ToString("D2")
         m_btyMessage = System.Text.Encoding.UTF8.GetBytes(str)
         SetFieldLength(GetFieldLength + m_btyMessage.Length)
     End Sub
