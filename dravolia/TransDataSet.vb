@@ -335,12 +335,12 @@ Public Class TransDataGtp
                 Dim strKifu As String = String.Empty
                 strRet &= "Lecture:"
                 Dim nSeq As Integer, nStoneFrom As Integer
-                Dim strRet2 As String = GetLecture(nSeq, nStoneFrom, strKifu, strLabel)
+                Dim strRet2 As String = GetLecture(nSeq, nStoneFrom, strLabel, strKifu)
                 strRet &= strRet2
                 strRet &= Space(1) & nSeq
                 strRet &= Space(1) & nStoneFrom
-                strRet &= Space(1) & strKifu
                 strRet &= Space(1) & strLabel
+                strRet &= Space(1) & strKifu
             Case GobanCtrl.Cmd.LectureSync
                 strRet &= "LectureSync:"
             Case GobanCtrl.Cmd.LectureEnd
@@ -353,12 +353,12 @@ Public Class TransDataGtp
                 Dim strKifu As String = String.Empty
                 strRet &= "LectureQA:"
                 Dim nSeq As Integer, nStoneFrom As Integer
-                Dim strRet2 As String = GetLecture(nSeq, nStoneFrom, strKifu, strLabel)
+                Dim strRet2 As String = GetLecture(nSeq, nStoneFrom, strLabel, strKifu)
                 strRet &= strRet2
                 strRet &= Space(1) & nSeq
                 strRet &= Space(1) & nStoneFrom
-                strRet &= Space(1) & strKifu
                 strRet &= Space(1) & strLabel
+                strRet &= Space(1) & strKifu
             Case GobanCtrl.Cmd.LectureQASync
                 strRet &= "LectureQASync:"
             Case GobanCtrl.Cmd.LectureQAReq
