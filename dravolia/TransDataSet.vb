@@ -335,8 +335,7 @@ Public Class TransDataGtp
                 Dim strKifu As String = String.Empty
                 strRet &= "Lecture:"
                 Dim nSeq As Integer, nStoneFrom As Integer
-                Dim strRet2 As String = GetLecture(nSeq, nStoneFrom, strLabel, strKifu)
-                strRet &= strRet2
+                strRet &= GetLecture(nSeq, nStoneFrom, strLabel, strKifu)
                 strRet &= Space(1) & nSeq
                 strRet &= Space(1) & nStoneFrom
                 strRet &= Space(1) & strLabel
@@ -353,8 +352,7 @@ Public Class TransDataGtp
                 Dim strKifu As String = String.Empty
                 strRet &= "LectureQA:"
                 Dim nSeq As Integer, nStoneFrom As Integer
-                Dim strRet2 As String = GetLecture(nSeq, nStoneFrom, strLabel, strKifu)
-                strRet &= strRet2
+                strRet &= GetLecture(nSeq, nStoneFrom, strLabel, strKifu)
                 strRet &= Space(1) & nSeq
                 strRet &= Space(1) & nStoneFrom
                 strRet &= Space(1) & strLabel
