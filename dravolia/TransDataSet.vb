@@ -219,23 +219,23 @@ Public Class TransDataGtp
         strKifu = String.Empty
         strLabel = String.Empty
 
-        Dim nCmd As Integer
+        Dim nLen As Integer
         Dim strSrc As String = GetMessage()
         ' The minimum of 31 characters covers command(2), symbol length plus a 14-character
         ' symbol(16), sequence(6), stone(3) and label length(4).
         If strSrc.Length >= 2 + 16 + 6 + 3 + 4 Then
-            int32.TryParse(strSrc.Substring(2, 2), nCmd)
+            int32.TryParse(strSrc.Substring(2, 2), nLen)
             ' Only a 14-character symbol is accepted. For any other length, nSeq and nStoneNoFrom
             ' stay -1 and the strings stay empty.
-            If nCmd = 14 Then
+            If nLen = 14 Then
                 str = strSrc.Substring(4, 14)
                 int32.TryParse(strSrc.Substring(2 + 16, 6), nSeq)
                 int32.TryParse(strSrc.Substring(2 + 16 + 6, 3), nStoneNoFrom)
-                ' nCmd is reused here to hold the label length.
-                int32.TryParse(strSrc.Substring(2 + 16 + 6 + 3, 4), nCmd)
-                If nCmd >= 0 AndAlso strSrc.Length >= 2 + 16 + 6 + 3 + 4 + nCmd Then
-                    strLabel = strSrc.Substring(2 + 16 + 6 + 3 + 4, nCmd)
-                    strKifu = strSrc.Substring(2 + 16 + 6 + 3 + 4 + nCmd)
+                ' nLen is reused here to hold the label length.
+                int32.TryParse(strSrc.Substring(2 + 16 + 6 + 3, 4), nLen)
+                If nLen >= 0 AndAlso strSrc.Length >= 2 + 16 + 6 + 3 + 4 + nLen Then
+                    strLabel = strSrc.Substring(2 + 16 + 6 + 3 + 4, nLen)
+                    strKifu = strSrc.Substring(2 + 16 + 6 + 3 + 4 + nLen)
                 End If
             End If
         End If
@@ -246,13 +246,13 @@ Public Class TransDataGtp
         nSeq = -1 : nStoneNoFrom = -1 : nStep = 0 : st = Nothing
         Dim str As String = String.Empty
 
-        Dim nCmd As Integer
+        Dim nLen As Integer
         Dim strSrc As String = GetMessage()
         ' The length must be exactly 38: the lecture header(27) followed by step(3), colour(2),
         ' X(2), Y(2) and type(2).
         If strSrc.Length = 2 + 16 + 6 + 3 + 3 + 2 + 2 + 2 + 2 Then
-            int32.TryParse(strSrc.Substring(2, 2), nCmd)
-            If nCmd = 14 Then
+            int32.TryParse(strSrc.Substring(2, 2), nLen)
+            If nLen = 14 Then
                 str = strSrc.Substring(4, 14)
                 int32.TryParse(strSrc.Substring(2 + 16, 6), nSeq)
                 int32.TryParse(strSrc.Substring(2 + 16 + 6, 3), nStoneNoFrom)
