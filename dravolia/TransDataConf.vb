@@ -33,19 +33,19 @@ Public Class TransDataConf
 
     Public Overrides Function DumpLog() As String
         Dim strLog As String
-        Dim t0, t1, t2 As Integer
+        Dim iConfNumber, iTUserId, iUserId As Integer
 
         ' header
         strLog = DumpHeader()
 
         ' content
         strLog += Space(1)
-        GetData(t0, t1, t2)
-        strLog += t0.ToString()
+        GetData(iConfNumber, iTUserId, iUserId)
+        strLog += iConfNumber.ToString()
         strLog += Space(1)
-        strLog += t1.ToString()
+        strLog += iTUserId.ToString()
         strLog += Space(1)
-        strLog += t2.ToString()
+        strLog += iUserId.ToString()
 
         strLog += Space(1)
 
