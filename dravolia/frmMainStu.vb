@@ -515,8 +515,8 @@ Public Class frmMainStu
         Log.TraceLog("↓ OnReceiveGtpMoveBackReq")
         DataSendAck(dt)
 
-        Dim Result As Integer
-        Result = dt.GetMoveBackReq()
+        Dim iMoveNo As Integer
+        iMoveNo = dt.GetMoveBackReq()
 
         tabMain.SelectedIndex = 0
         If gbnGame.ShowConfirm() Then
@@ -527,7 +527,7 @@ Public Class frmMainStu
             gtp.SetFieldSender(m_Student.Id)
             gtp.SetFieldTmstmp()
             gtp.SetFieldType(DataType.GTP)
-            gtp.SetMoveBack(Result)
+            gtp.SetMoveBack(iMoveNo)
 
             DataSend(gtp)
         Else
@@ -549,12 +549,12 @@ Public Class frmMainStu
         Log.TraceLog("↓ OnReceiveGtpMoveBack")
         DataSendAck(dt)
 
-        Dim Result As Integer
-        Result = dt.GetMoveBack()
+        Dim iMoveNo As Integer
+        iMoveNo = dt.GetMoveBack()
 
         gbnGame.CloseConfirm()
 
-        If Result > 0 Then
+        If iMoveNo > 0 Then
             gbnGame.GTP_MoveBack(True)
         End If
 
