@@ -570,11 +570,11 @@ Public Class frmMainStu
 
         DataSendAck(dt)
 
-        Dim seq As Integer, idx As Integer, id As String
+        Dim seq As Integer, stoneNoFrom As Integer, id As String
         Dim sgf As String = String.Empty
         Dim label As String = String.Empty
 
-        id = dt.GetLecture(seq, idx, label, sgf)
+        id = dt.GetLecture(seq, stoneNoFrom, label, sgf)
         Dim FileName As String = Util.GetTempLectureKifuFile(m_Student.Id)
         If Not Util.SaveFile(FileName, sgf) Then
             Log.TraceLog("↑ OnReceiveGtpLecture")
@@ -600,7 +600,7 @@ Public Class frmMainStu
 
         m_LectureId = id
         m_LectureSeq = seq
-        gbnLecture.StoneNoFrom = idx
+        gbnLecture.StoneNoFrom = stoneNoFrom
 
         gbnLecture.LoadKifu(FileName, False)
 
@@ -652,11 +652,11 @@ Public Class frmMainStu
             Exit Sub
         End If
 
-        Dim seq As Integer, idx As Integer, id As String
+        Dim seq As Integer, stoneNoFrom As Integer, id As String
         Dim sgf As String = String.Empty
         Dim label As String = String.Empty
 
-        id = dt.GetLecture(seq, idx, label, sgf)
+        id = dt.GetLecture(seq, stoneNoFrom, label, sgf)
         Dim FileName As String = Util.GetTempLectureQAKifuFile(m_Student.Id)
         If Not Util.SaveFile(FileName, sgf) Then
             Log.TraceLog("↑ OnReceiveGtpLectureQA")
@@ -682,7 +682,7 @@ Public Class frmMainStu
 
         m_LectureQAId = id
         m_LectureQASeq = seq
-        m_frmKento.gbnReceive.StoneNoFrom = idx
+        m_frmKento.gbnReceive.StoneNoFrom = stoneNoFrom
 
         m_frmKento.gbnReceive.LoadKifu(FileName, False)
 
