@@ -1074,9 +1074,9 @@ Public Class frmMainTea
         End If
 
         Dim strKifu As String = String.Empty
-        Dim strColor As String = String.Empty
+        Dim strLabel As String = String.Empty
         Dim iStno1, iStno2 As Integer
-        Dim strResult As String = dt.GetLecture(iStno1, iStno2, strColor, strKifu)  '棋譜の内容、開始石番号、終了石番号を解析
+        Dim strResult As String = dt.GetLecture(iStno1, iStno2, strLabel, strKifu)  '棋譜の内容、開始石番号、終了石番号を解析
 
         Dim strFileLec As String = Util.GetTempLectureQAKifuFile(stu.Id)
         If Util.SaveFile(strFileLec, strKifu) = False Then                          '棋譜ファイルを書き込む
@@ -1085,25 +1085,25 @@ Public Class frmMainTea
         End If
 
         ''''ラベル作成
-        Dim Color(19, 19) As Byte
-        If strColor.Length > 0 AndAlso strColor.Length Mod 5 = 0 Then
+        Dim arrLabel(19, 19) As Byte
+        If strLabel.Length > 0 AndAlso strLabel.Length Mod 5 = 0 Then
             Dim Idx As Integer = 0
             Dim x As Integer
             Dim Y As Integer
             Dim b As Byte
-            While Idx < strColor.Length
-                Integer.TryParse(strColor.Substring(Idx, 2), x)
-                Integer.TryParse(strColor.Substring(Idx + 2, 2), Y)
-                b = CByte(Asc(strColor.Substring(Idx + 4, 1)))
+            While Idx < strLabel.Length
+                Integer.TryParse(strLabel.Substring(Idx, 2), x)
+                Integer.TryParse(strLabel.Substring(Idx + 2, 2), Y)
+                b = CByte(Asc(strLabel.Substring(Idx + 4, 1)))
                 Idx += 5
-                If x >= 0 AndAlso x <= Color.GetUpperBound(0) AndAlso _
-                   Y >= 0 AndAlso Y <= Color.GetUpperBound(1) Then
-                    Color(x, Y) = b
+                If x >= 0 AndAlso x <= arrLabel.GetUpperBound(0) AndAlso _
+                   Y >= 0 AndAlso Y <= arrLabel.GetUpperBound(1) Then
+                    arrLabel(x, Y) = b
                 End If
             End While
         End If
 
-        frmInteractive.gbnReceive.ResetLabel(Color)
+        frmInteractive.gbnReceive.ResetLabel(arrLabel)
 
 
         Dim cou As Integer = frmInteractive.gbnReceive.KifuObj.ShowCnt   'play回数記録
