@@ -1075,8 +1075,8 @@ Public Class frmMainTea
 
         Dim strKifu As String = String.Empty
         Dim strLabel As String = String.Empty
-        Dim iStno1, iStno2 As Integer
-        Dim strResult As String = dt.GetLecture(iStno1, iStno2, strLabel, strKifu)  '棋譜の内容、開始石番号、終了石番号を解析
+        Dim iSeq, iStoneNoFrom As Integer
+        Dim strResult As String = dt.GetLecture(iSeq, iStoneNoFrom, strLabel, strKifu)  '棋譜の内容、開始石番号、終了石番号を解析
 
         Dim strFileLec As String = Util.GetTempLectureQAKifuFile(stu.Id)
         If Util.SaveFile(strFileLec, strKifu) = False Then                          '棋譜ファイルを書き込む
@@ -1108,7 +1108,7 @@ Public Class frmMainTea
 
         Dim cou As Integer = frmInteractive.gbnReceive.KifuObj.ShowCnt   'play回数記録
         frmInteractive.gbnReceive.InLecture = True  '講義中に設定すると石番号の進む毎ラベルを同時に更新
-        frmInteractive.gbnReceive.StoneNoFrom = iStno2  '講義中の石番号をreplayかどうかを判断
+        frmInteractive.gbnReceive.StoneNoFrom = iStoneNoFrom  '講義中の石番号をreplayかどうかを判断
         frmInteractive.gbnReceive.LoadKifu(strFileLec, False)
         If frmInteractive.gbnReceive.KifuObj.ShowCnt = cou + 1 Then    '正しくplayした時に限り音を流す
             frmInteractive.gbnReceive.PlaySound()
