@@ -699,9 +699,9 @@ Public Class frmMainTea
 
         Dim idx As Integer = 0
         If SelectStu IsNot Nothing Then
-            For tmp As Integer = 0 To cmbStudent.Tag.Count - 1
-                If SelectStu.Equals(cmbStudent.Tag(tmp)) Then
-                    idx = tmp + 1
+            For i As Integer = 0 To cmbStudent.Tag.Count - 1
+                If SelectStu.Equals(cmbStudent.Tag(i)) Then
+                    idx = i + 1
                     Exit For
                 End If
             Next
