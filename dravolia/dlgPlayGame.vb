@@ -110,7 +110,7 @@ Public Class dlgPlayGame
         Dim stu As InfoUser = CType(Me._OwnerGoban.Student, InfoUser)
         stu.Kento = False
 
-        Dim frm As frmInteractive = CType(stu.KentoGoban, frmInteractive)
+        Dim frm As frmInteractive = stu.KentoGoban
 
         frm.KifuFile = _OwnerGoban.KifuPath
         frm.Show()
