@@ -44,9 +44,9 @@ Public Class dlgPlayGame
         trans.SetGameOver(gameOverArg.Type, gameOverArg.Result, gameOverArg.ListClicked)
         DataSend(trans)
 
-        ' Only type 0 also ends the game on the owner board; other types are only sent to the
+        ' Only RS also ends the game on the owner board; other types are only sent to the
         ' student.
-        If gameOverArg.Type = 0 Then
+        If gameOverArg.Type = Over.RS Then
             _OwnerGoban.GTP_GameOver(gameOverArg.Result)
         End If
     End Sub
