@@ -3,7 +3,7 @@ Imports dravolia.common
 Imports dravolia.data.model
 
 Public Class Conference
-    Private _ConfNumber As Integer = 5000
+    Private _ConfNumber As Integer = Constant.CONFNUMBER
     Private _ConfUsers As New List(Of ConfUser)
     Private _Process As Process
 
