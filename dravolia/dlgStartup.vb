@@ -144,12 +144,12 @@ Public Class dlgStartup
         End If
 
         Try
-            Dim dt As String = Nothing
+            Dim usbFolder As String = Nothing
             For Each di As System.IO.DriveInfo In usbList
-                dt = di.RootDirectory.FullName
+                usbFolder = di.RootDirectory.FullName
                 ' Each backup goes to a new folder named with a timestamp under KIFU_FOLDER on the
                 ' drive root.
-                My.Computer.FileSystem.CopyDirectory(Util.GetKifuDir, dt & common.Constant.KIFU_FOLDER & common.TimeUtil.getTimeStampLog)
+                My.Computer.FileSystem.CopyDirectory(Util.GetKifuDir, usbFolder & common.Constant.KIFU_FOLDER & common.TimeUtil.getTimeStampLog)
             Next
             msgDlg.Msg = My.Resources.Resource.dlgStartup_dlgOK_UsbSaveOK
         Catch ex As Exception
