@@ -431,15 +431,15 @@ Public Class frmStartup
 
         'USBにコピー
         Dim usbFolder As String
-        Dim kifuFolder As String
+        Dim backupFile As String
         ' Each attached USB drive receives its own copy.
         For Each usb As DriveInfo In usbDrives
             usbFolder = usb.RootDirectory.FullName
             ' Every "." in the backup name gets a timestamp inserted before it, so "a.b" becomes
             ' "a" + stamp + ".b". The stamp is taken again for each drive.
-            kifuFolder = common.Constant.BACKUP_FILE.Replace(".", common.TimeUtil.getTimeStampLog + ".")
+            backupFile = common.Constant.BACKUP_FILE.Replace(".", common.TimeUtil.getTimeStampLog + ".")
             usbFolder += "\"
-            usbFolder += kifuFolder
+            usbFolder += backupFile
             m_Data.SaveDataFile(usbFolder)
         Next
 
