@@ -94,18 +94,18 @@ Public Class dlgTeaContact
                     m_lstAttach.RemoveAt(e.RowIndex)
                 Else
                     If Me.ofdAddFile.ShowDialog = Windows.Forms.DialogResult.OK Then
-                        Dim bl As Boolean = False
+                        Dim bFound As Boolean = False
                         For Each itm As String In m_lstAttach
                             ' The same full path selected again is ignored and no row is added.
                             ' The row shows only the file name, but the full path is what gets
                             ' sent.
                             If itm.Equals(Me.ofdAddFile.FileName) Then
-                                bl = True
+                                bFound = True
                                 Exit For
                             End If
                         Next
 
-                        If Not bl Then
+                        If Not bFound Then
                             '追加処理
                             m_lstAttach.Add(Me.ofdAddFile.FileName)
                             sender.Rows(e.RowIndex).Cells("colOp").Value = "×"
