@@ -209,9 +209,7 @@ Public Class frmInteractive
   End Sub
   Private Sub SendKifu()
     _SeqNo += 1
-    Dim lct As String = GetNowKifu()
-    Dim lbl As String = GetNowLabel()
-    BeginLecture(lct, lbl)
+    BeginLecture(GetNowKifu(), GetNowLabel())
   End Sub
 
   Private Sub gbnSend_DoFileOpen(sender As Object, e As EventArgs) Handles gbnSend.DoFileOpen
