@@ -221,8 +221,8 @@ Public Class frmInteractive
   End Sub
 
   Private Sub gbnSend_DoClick(sender As Object, e As EventArgs) Handles gbnSend.DoClick
-    Dim lbl As GobanCtrl.ClickArg = DirectCast(e, GobanCtrl.ClickArg)
-    gbnSend.SetLabel(lbl.point.X, lbl.point.Y, _Label)
+    Dim arg As GobanCtrl.ClickArg = DirectCast(e, GobanCtrl.ClickArg)
+    gbnSend.SetLabel(arg.point.X, arg.point.Y, _Label)
     _Label += 1
     ' Letters go A to Z in click order, then wrap, so a 27th mark reuses A.
     If _Label > Asc("Z"c) Then
