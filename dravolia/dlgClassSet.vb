@@ -1,4 +1,3 @@
-Imports StandAloneData
 Imports dravolia.common
 
 Public Class dlgClassSet

@@ -1,8 +1,5 @@
 Option Explicit On
 
-Imports dravolia.coreobject
-Imports dravolia.dao
-Imports dravolia.exceptions
 Imports dravolia.common.Constant
 Imports dravolia.common
 Imports dravolia.data.model
