@@ -85,12 +85,12 @@ Public Class frmMainStu
 
         grdKifu.Rows.Clear()
 
-        Dim iRow As Integer, arrKifuString As String
+        Dim iRow As Integer, strKifuFile As String
         Dim kifu As GobanCtrl.KifuFile
         If arrKifuFiles IsNot Nothing Then
-            For Each arrKifuString In arrKifuFiles
+            For Each strKifuFile In arrKifuFiles
                 kifu = New GobanCtrl.KifuFile
-                If kifu.LoadFile(arrKifuString, True, False) Then
+                If kifu.LoadFile(strKifuFile, True, False) Then
                     lst.Add(kifu)
                 End If
             Next
