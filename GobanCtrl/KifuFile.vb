@@ -1,7 +1,5 @@
 Imports System.Text
 Imports System.Text.RegularExpressions
-Imports Library.Utils
-Imports Library.IO
 Imports Library.Data.Tree
 ''' <summary>
 ''' Holds one Kifu and converts it between record text and a header plus a move tree under

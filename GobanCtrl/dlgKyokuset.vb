@@ -1,5 +1,3 @@
-Imports GobanCtrl.Library
-
 Public Class dlgKyokuset
     Private _KifuObj As New Kifu
     Public Property EditMode As Boolean = False
