@@ -374,7 +374,7 @@ Public Class ClassroomTests
                                                                                                  Dim lv As ListView = Ctl(Of ListView)(s, "ListView1")
                                                                                                  lv.Items(3).Selected = True
                                                                                                  GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lv, {EventArgs.Empty})
-                                                                                             End Sub)
+                                                                                             End Sub, Function(s) Form.ActiveForm Is s)   ' Mono は前面の窓になるまでその画面を閉じない(利用者のダブルクリックは前面にしてから)
                                                                     Ctl(Of Button)(g, "btnStoneImageB").PerformClick()
                                                                     seen.Add(Design.GetStoneImage(StoneColor.BLACK, 13, 30, True))
                                                                     seen.Add(BoardColor(thumb).ToArgb())    ' 教室の盤は保存までそのまま
